@@ -1,0 +1,54 @@
+Partial Class Editor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DocHeight As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents DocWidth As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Panel_ObjectCaptoin As System.Windows.Forms.Panel
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents VertMaker As System.Windows.Forms.PictureBox
+    Friend WithEvents HorzMarker As System.Windows.Forms.PictureBox
+    Friend WithEvents FontDialog2 As System.Windows.Forms.FontDialog
+    Friend WithEvents DocumentListPicture As System.Windows.Forms.PictureBox
+    Friend WithEvents Timer3 As System.Windows.Forms.Timer
+    Friend WithEvents Link_Help As System.Windows.Forms.LinkLabel
+    Friend WithEvents OutPutPreview As System.Windows.Forms.Button
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents ColorPaletPanel As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox6 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox7 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Color1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ExtenedColorPalete As System.Windows.Forms.Panel
+    Friend WithEvents SetTransparentLink As System.Windows.Forms.LinkLabel
+    Friend WithEvents PictureBox10 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox11 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox12 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox8 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox9 As System.Windows.Forms.PictureBox
+    Friend WithEvents SelectedColor As System.Windows.Forms.PictureBox
+    Friend WithEvents ColorPaleteLabel As System.Windows.Forms.Label
+    Friend WithEvents PictureBox13 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox14 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox15 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox16 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox17 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox18 As System.Windows.Forms.PictureBox
+    Friend WithEvents MoreColorsLink As System.Windows.Forms.LinkLabel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents DSL As System.Windows.Forms.PictureBox
+    Friend WithEvents DSR As System.Windows.Forms.PictureBox
+    Friend WithEvents DST As System.Windows.Forms.PictureBox
+    Friend WithEvents DSB As System.Windows.Forms.PictureBox
+    Friend WithEvents Timer4 As System.Windows.Forms.Timer
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Timer5 As System.Windows.Forms.Timer
+    Friend WithEvents AlignLeftButton As System.Windows.Forms.Label
+    Friend WithEvents AlignRightButton As System.Windows.Forms.Label
+End Class

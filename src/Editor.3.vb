@@ -1,0 +1,5 @@
+Imports System.Drawing.Imaging
+Partial Public Class Editor
+    Inherits System.Windows.Forms.Form
+
+End Class
