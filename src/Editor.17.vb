@@ -667,15 +667,14 @@ Partial Public Class Editor
     End Sub
 
     ''' <summary>
-    ''' Redoes the move at the current index and then advances. The index stops at 20, so at 20
-    ''' every later click redoes entry 20 again.
+    ''' Advances to the move that the last undo stepped back from and redoes it. The index stops at
+    ''' 20, so at 20 every later click redoes entry 20 again.
     ''' </summary>
     Private Sub RedoMoves_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RedoMoves.Click
-        RedoMove(Docs(CurrentDoc).History.Index)
-
         If Docs(CurrentDoc).History.Index < 20 Then
             Docs(CurrentDoc).History.Index += 1
         End If
+        RedoMove(Docs(CurrentDoc).History.Index)
 
     End Sub
 

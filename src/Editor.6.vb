@@ -18,16 +18,16 @@ Sub SetColorScheme(ByVal Mode As String)
     If Mode = "Black" Then
         Me.BackColor = Color.Black
 
-        UndoMovesGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\Black\undomoves.bmp")
-        NewDocument.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\Newdocument.bmp")
-        Command_Open.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\OPENFILES.bmp")
-        Command_Save.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\SAVE.bmp")
-        Command_Print.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\PRINT.bmp")
+        UndoMovesGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/Black/undomoves.bmp")
+        NewDocument.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/Newdocument.bmp")
+        Command_Open.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/OPENFILES.bmp")
+        Command_Save.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/SAVE.bmp")
+        Command_Print.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/PRINT.bmp")
 
-        MakeSameSize.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\samesize.bmp")
+        MakeSameSize.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/samesize.bmp")
         CheckBox1.ForeColor = Color.White
 
-        SaveImageof.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\SAVEIMAGE.bmp")
+        SaveImageof.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/SAVEIMAGE.bmp")
 
         ComboBox1.ForeColor = Color.Lime
         ComboBox1.BackColor = Color.Black
@@ -65,27 +65,27 @@ Sub SetColorScheme(ByVal Mode As String)
         ObjectList.ForeColor = Color.Lime
         ObjectList.BackColor = Color.Black
 
-        TextStyleGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\Black\fontbar.jpg")
-        TextAlighnmentGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\Black\alighnment.jpg")
-        DepthOrderGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\Black\layoutorder.jpg")
-        CenteringGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\Black\centering.jpg")
+        TextStyleGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/Black/fontbar.jpg")
+        TextAlighnmentGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/Black/alighnment.jpg")
+        DepthOrderGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/Black/layoutorder.jpg")
+        CenteringGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/Black/centering.jpg")
 
-        RotateDown.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\Black\down.bmp")
-        RotateUp.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\up.bmp")
+        RotateDown.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/Black/down.bmp")
+        RotateUp.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/up.bmp")
 
-        CloseDocumentButton.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\close.bmp")
-        Pic_Close.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\close.bmp")
-        Pic_CloseHover.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\close_Hover.bmp")
+        CloseDocumentButton.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/close.bmp")
+        Pic_Close.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/close.bmp")
+        Pic_CloseHover.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/close_Hover.bmp")
 
-        DocumentListPicture.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\documentlist.png")
+        DocumentListPicture.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/documentlist.png")
 
         OpenFilesList.BackColor = Color.Black
         OpenFilesList.SetColorScheme("Black")
         ControlText.ForeColor = Color.Lime
         ControlText.BackColor = Color.FromArgb(0, 64, 0)
-        FontBackColor.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\fontbackcolor.jpg")
-        Button5.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\Black\coolertext.bmp")
-        Button3.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\Black\3dtext.bmp")
+        FontBackColor.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/fontbackcolor.jpg")
+        Button5.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/Black/coolertext.bmp")
+        Button3.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/Black/3dtext.bmp")
         Button5.FlatAppearance.BorderColor = Color.White
         Button3.FlatAppearance.BorderColor = Color.White
         Button2.FlatAppearance.BorderColor = Color.White
@@ -97,11 +97,11 @@ Sub SetColorScheme(ByVal Mode As String)
         Button6.FlatAppearance.BorderColor = Color.White
         Button6.ForeColor = Color.Green
 
-        RevertImage.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\RevertImage.bmp")
-        AlignLeftButton.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\alignleft.bmp")
-        AlignRightButton.Image = Image.FromFile(Application.StartupPath & "\Themes\Black\alignright.bmp")
-        AlignTops.Image = Image.FromFile(Application.StartupPath & "\Themes\black\aligntops.bmp")
-        AlignBottoms.Image = Image.FromFile(Application.StartupPath & "\Themes\black\alignbottoms.bmp")
+        RevertImage.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/RevertImage.bmp")
+        AlignLeftButton.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/alignleft.bmp")
+        AlignRightButton.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/alignright.bmp")
+        AlignTops.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/aligntops.bmp")
+        AlignBottoms.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/alignbottoms.bmp")
 
         ' The chosen theme is saved through SetSetting so it can be read back later.
         SetSetting("Theme", "Black")
@@ -110,15 +110,15 @@ Sub SetColorScheme(ByVal Mode As String)
     If Mode = "White" Then
         Me.BackColor = Color.White
 
-        UndoMovesGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\white\undomoves.bmp")
-        NewDocument.Image = Image.FromFile(Application.StartupPath & "\Themes\White\Newdocument.bmp")
-        Command_Open.Image = Image.FromFile(Application.StartupPath & "\Themes\White\OPENFILES.bmp")
-        Command_Save.Image = Image.FromFile(Application.StartupPath & "\Themes\White\SAVE.bmp")
-        Command_Print.Image = Image.FromFile(Application.StartupPath & "\Themes\White\PRINT.bmp")
+        UndoMovesGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/White/undomoves.bmp")
+        NewDocument.Image = Image.FromFile(Application.StartupPath & "/Themes/White/Newdocument.bmp")
+        Command_Open.Image = Image.FromFile(Application.StartupPath & "/Themes/White/OPENFILES.bmp")
+        Command_Save.Image = Image.FromFile(Application.StartupPath & "/Themes/White/SAVE.bmp")
+        Command_Print.Image = Image.FromFile(Application.StartupPath & "/Themes/White/PRINT.bmp")
 
-        SaveImageof.Image = Image.FromFile(Application.StartupPath & "\Themes\White\SAVEIMAGE.bmp")
+        SaveImageof.Image = Image.FromFile(Application.StartupPath & "/Themes/White/SAVEIMAGE.bmp")
 
-        MakeSameSize.Image = Image.FromFile(Application.StartupPath & "\Themes\white\samesize.bmp")
+        MakeSameSize.Image = Image.FromFile(Application.StartupPath & "/Themes/White/samesize.bmp")
 
         ComboBox1.ForeColor = Color.Blue
         ComboBox1.BackColor = Color.White
@@ -153,28 +153,28 @@ Sub SetColorScheme(ByVal Mode As String)
         ObjectList.ForeColor = Color.Blue
         ObjectList.BackColor = Color.White
 
-        TextStyleGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\White\fontbar.bmp")
-        TextAlighnmentGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\White\alighnment.bmp")
-        DepthOrderGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\White\z-order.bmp")
-        CenteringGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\White\centering.bmp")
+        TextStyleGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/White/fontbar.bmp")
+        TextAlighnmentGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/White/alighnment.bmp")
+        DepthOrderGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/White/z-order.bmp")
+        CenteringGroup.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/White/centering.bmp")
 
-        RotateDown.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\White\down.bmp")
-        RotateUp.Image = Image.FromFile(Application.StartupPath & "\Themes\White\up.bmp")
+        RotateDown.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/White/down.bmp")
+        RotateUp.Image = Image.FromFile(Application.StartupPath & "/Themes/White/up.bmp")
 
-        CloseDocumentButton.Image = Image.FromFile(Application.StartupPath & "\Themes\White\close.bmp")
-        Pic_Close.Image = Image.FromFile(Application.StartupPath & "\Themes\White\close.bmp")
-        Pic_CloseHover.Image = Image.FromFile(Application.StartupPath & "\Themes\White\close_Hover.bmp")
+        CloseDocumentButton.Image = Image.FromFile(Application.StartupPath & "/Themes/White/close.bmp")
+        Pic_Close.Image = Image.FromFile(Application.StartupPath & "/Themes/White/close.bmp")
+        Pic_CloseHover.Image = Image.FromFile(Application.StartupPath & "/Themes/White/close_Hover.bmp")
 
-        DocumentListPicture.Image = Image.FromFile(Application.StartupPath & "\Themes\white\documentlist.bmp")
+        DocumentListPicture.Image = Image.FromFile(Application.StartupPath & "/Themes/White/documentlist.bmp")
 
         OpenFilesList.BackColor = Color.White
         OpenFilesList.SetColorScheme("White")
         ControlText.ForeColor = Color.Navy
         ControlText.BackColor = Color.White
-        FontBackColor.Image = Image.FromFile(Application.StartupPath & "\Themes\white\fontbackcolor.bmp")
+        FontBackColor.Image = Image.FromFile(Application.StartupPath & "/Themes/White/fontbackcolor.bmp")
 
-        Button5.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\white\coolertext.bmp")
-        Button3.BackgroundImage = Image.FromFile(Application.StartupPath & "\Themes\white\3dtext.bmp")
+        Button5.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/White/coolertext.bmp")
+        Button3.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/White/3dtext.bmp")
         Button5.FlatAppearance.BorderColor = Color.Black
         Button3.FlatAppearance.BorderColor = Color.Black
         Button2.FlatAppearance.BorderColor = Color.Black
@@ -190,11 +190,11 @@ Sub SetColorScheme(ByVal Mode As String)
         SetTransparentLink.LinkColor = Color.Blue
         PageSizeLabel.ForeColor = Color.Blue
 
-        RevertImage.Image = Image.FromFile(Application.StartupPath & "\Themes\white\RevertImage.bmp")
-        AlignLeftButton.Image = Image.FromFile(Application.StartupPath & "\Themes\white\alignleft.bmp")
-        AlignRightButton.Image = Image.FromFile(Application.StartupPath & "\Themes\white\alignright.bmp")
-        AlignTops.Image = Image.FromFile(Application.StartupPath & "\Themes\white\aligntops.bmp")
-        AlignBottoms.Image = Image.FromFile(Application.StartupPath & "\Themes\white\alignbottoms.bmp")
+        RevertImage.Image = Image.FromFile(Application.StartupPath & "/Themes/White/RevertImage.bmp")
+        AlignLeftButton.Image = Image.FromFile(Application.StartupPath & "/Themes/White/alignleft.bmp")
+        AlignRightButton.Image = Image.FromFile(Application.StartupPath & "/Themes/White/alignright.bmp")
+        AlignTops.Image = Image.FromFile(Application.StartupPath & "/Themes/White/aligntops.bmp")
+        AlignBottoms.Image = Image.FromFile(Application.StartupPath & "/Themes/White/alignbottoms.bmp")
 
         SetSetting("Theme", "White")
     End If
@@ -207,13 +207,13 @@ Sub DisableControls(ByVal State As Boolean)
     If State = False Then
         ' State True disables every control on the current document; False re-enables them and
         ' refreshes each one so it redraws in its enabled look.
-        For Each c In Docs.Item(CurrentDoc).Controls
+        For Each c In Docs(CurrentDoc).Controls
             c.enabled = True
 
             c.refresh()
         Next
     ElseIf State = True Then
-        For Each c In Docs.Item(CurrentDoc).Controls
+        For Each c In Docs(CurrentDoc).Controls
             c.enabled = False
         Next
     End If
@@ -226,9 +226,9 @@ Private Sub ChangeViewedDocument(ByVal DocumentName As String)
             ' equals SelectedFilesTabName. If none matches, CurrentDoc keeps its old value and
             ' that document is shown again.
             For i As Int16 = 0 To TotalDocs
-                If IsNothing(Docs.Item(i)) = False Then
-                    Docs.Item(i).Visible = False
-                    If Docs.Item(i).DocTag = SelectedFilesTabName Then
+                If IsNothing(Docs(i)) = False Then
+                    Docs(i).Visible = False
+                    If Docs(i).DocTag = SelectedFilesTabName Then
                         CurrentDoc = i
                     End If
                 End If
@@ -236,7 +236,7 @@ Private Sub ChangeViewedDocument(ByVal DocumentName As String)
             Next
 
 
-        Docs.Item(CurrentDoc).Visible = True
+        Docs(CurrentDoc).Visible = True
 
         ObjectList.Items.Clear()
         ObjectList.Items.Add("[Background]")
@@ -247,23 +247,23 @@ Private Sub ChangeViewedDocument(ByVal DocumentName As String)
 
         ' ShapeContainer777 is left out here and in InitializeZorder. Line shapes are listed from
         ' LineShapeCollection instead.
-        For Each a In Docs.Item(CurrentDoc).Controls
+        For Each a In Docs(CurrentDoc).Controls
             If a.name = "ShapeContainer777" Then
             Else
                 ObjectList.Items.Add(a.Name)
             End If
         Next
-        For Each SuperLine As SuperLineShape In Docs.Item(CurrentDoc).LineShapeCollection
+        For Each SuperLine As SuperLineShape In Docs(CurrentDoc).LineShapeCollection
             ObjectList.Items.Add(SuperLine.Name)
         Next
 
-        DocHeight.Text = Docs.Item(CurrentDoc).Height
-        DocWidth.Text = Docs.Item(CurrentDoc).Width
+        DocHeight.Text = Docs(CurrentDoc).Height
+        DocWidth.Text = Docs(CurrentDoc).Width
         Try
             ' The range covers the part of the page that does not fit in the container, plus the
             ' other bar's thickness. For example, a height of 1100 in a 600 container with a 17
             ' high bar gives 1100 - 600 + 17 = 517.
-            VScrollBar1.Maximum = Docs.Item(CurrentDoc).Height - DocumentContainer.Height + HScrollBar1.Height
+            VScrollBar1.Maximum = Docs(CurrentDoc).Height - DocumentContainer.Height + HScrollBar1.Height
 
             VScrollBar1.Visible = True
         Catch
@@ -272,7 +272,7 @@ Private Sub ChangeViewedDocument(ByVal DocumentName As String)
         Try
             HScrollBar1.Visible = True
 
-            HScrollBar1.Maximum = Docs.Item(CurrentDoc).Width - DocumentContainer.Width + VScrollBar1.Width
+            HScrollBar1.Maximum = Docs(CurrentDoc).Width - DocumentContainer.Width + VScrollBar1.Width
         Catch
             HScrollBar1.Visible = False
         End Try
@@ -296,23 +296,23 @@ Private Sub ChangeViewedDocument(ByVal DocumentName As String)
         ' Business cards map to index 2 whatever their size. The other four entries also need an
         ' exact size: 850 x 1100 gives Normal 0 or GreetingCard 1, and 1100 x 850 gives Normal 3
         ' or TriFold 4. Any other combination leaves the previous selection in place.
-        If Docs.Item(CurrentDoc).SetupType = "BusinessCard" Then
+        If Docs(CurrentDoc).SetupType = "BusinessCard" Then
             ComboBox1.SelectedIndex = 2
         End If
 
-        If Docs.Item(CurrentDoc).Width = 850 And Docs.Item(CurrentDoc).Height = 1100 Then
-            If Docs.Item(CurrentDoc).SetupType = "Normal" Then
+        If Docs(CurrentDoc).Width = 850 And Docs(CurrentDoc).Height = 1100 Then
+            If Docs(CurrentDoc).SetupType = "Normal" Then
                 ComboBox1.SelectedIndex = 0
             End If
-            If Docs.Item(CurrentDoc).SetupType = "GreetingCard" Then
+            If Docs(CurrentDoc).SetupType = "GreetingCard" Then
                 ComboBox1.SelectedIndex = 1
             End If
         End If
-        If Docs.Item(CurrentDoc).Width = 1100 And Docs.Item(CurrentDoc).Height = 850 Then
-            If Docs.Item(CurrentDoc).SetupType = "Normal" Then
+        If Docs(CurrentDoc).Width = 1100 And Docs(CurrentDoc).Height = 850 Then
+            If Docs(CurrentDoc).SetupType = "Normal" Then
                 ComboBox1.SelectedIndex = 3
             End If
-            If Docs.Item(CurrentDoc).SetupType = "TriFold" Then
+            If Docs(CurrentDoc).SetupType = "TriFold" Then
                 ComboBox1.SelectedIndex = 4
             End If
         End If
@@ -330,7 +330,7 @@ Private Sub ChangeViewedDocument(ByVal DocumentName As String)
 
     ' This line is outside the Try, so the grid checkbox follows the current document even when a
     ' step above failed and the rest of the refresh was skipped.
-    CheckBox1.Checked = Docs.Item(CurrentDoc).Grid
+    CheckBox1.Checked = Docs(CurrentDoc).Grid
 
 End Sub
 
@@ -339,7 +339,7 @@ Private Sub ApplyZorder()
     ' highest value on top.
     Zorder1.Sort(Zorder1.Columns(1), ComponentModel.ListSortDirection.Ascending)
     For Each row As DataGridViewRow In Zorder1.Rows
-        For Each c In Docs.Item(CurrentDoc).Controls
+        For Each c In Docs(CurrentDoc).Controls
             If c.name = row.Cells(0).Value Then
                 c.bringtofront()
             End If
@@ -356,7 +356,7 @@ Sub UpdateTransperancy()
     ' The old document is taken out of Offs before a new one is assigned, so Offs only ever holds
     ' the current copy.
     Offs.Controls.Remove(Offs.Doc)
-    NewDoc = SetDoc(Docs.Item(CurrentDoc))
+    NewDoc = SetDoc(Docs(CurrentDoc))
 
 
     Offs.DataGridView1.Rows.Clear()
@@ -401,7 +401,7 @@ Sub AddZorder(ByVal Key As String)
     row.Cells.Add(cell)
 
     Zorder1.Rows.Add(row)
-    For Each c In Docs.Item(CurrentDoc).Controls
+    For Each c In Docs(CurrentDoc).Controls
         If c.name = row.Cells(0).Value Then
             c.zorder = row.Cells(1).Value
             ' BringToFront puts the added control on top at once, without waiting for ApplyZorder.
@@ -418,7 +418,7 @@ Private Sub InitializeZorder()
     ' After this loop TotalControls equals the number of rows, so AddZorder can use it as the next
     ' order value.
     TotalControls = 0
-    For Each c In Docs.Item(CurrentDoc).Controls
+    For Each c In Docs(CurrentDoc).Controls
         If c.name = "ShapeContainer777" Then
         Else
             Dim row As DataGridViewRow = New DataGridViewRow

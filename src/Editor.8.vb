@@ -5,7 +5,7 @@ Partial Public Class Editor
         ObjectList.SelectedItem = Name
         Objectlist_SelectedIndexChanged(sender, e)
     End Sub
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click, Button5.Click
         DrawRect = True
         Docs(CurrentDoc).Cursor = Cursors.Cross
         AddaControl = True
@@ -39,12 +39,19 @@ Partial Public Class Editor
         DSR.Visible = False
         DST.Visible = False
         DSB.Visible = False
-        ItemToAdd = New SuperLabel
-        SuperLabelNameIncrement(CurrentDoc) += 1
-        ItemToAdd.Name = "Text" & SuperLabelNameIncrement(CurrentDoc)
+        ' Button5 adds art text the same way, named as Paste names art text.
+        Dim Prefix As String = If(sender Is Button5, "CoolerText", "Text")
+        Dim NameIncrement() As Integer = If(sender Is Button5, SuperCoolTextIncrement, SuperLabelNameIncrement)
+        If sender Is Button5 Then
+            ItemToAdd = New SuperArtText
+        Else
+            ItemToAdd = New SuperLabel
+            ItemToAdd.Text = "[Enter Text]"
+        End If
+        NameIncrement(CurrentDoc) += 1
+        ItemToAdd.Name = Prefix & NameIncrement(CurrentDoc)
         ItemToAdd.BackColor = Color.Transparent
         ItemToAdd.ForeColor = SelectedColor.BackColor
-        ItemToAdd.Text = "[Enter Text]"
         ItemToAdd.AutoSize = False
         ItemToAdd.AutoEllipsis = True
         ItemToAdd.TextAlign = ContentAlignment.MiddleLeft
@@ -60,8 +67,8 @@ Partial Public Class Editor
                 Application.DoEvents()
             Next
             If TheSame = True Then
-                SuperLabelNameIncrement(CurrentDoc) += 1
-                ItemToAdd.name = "Text" & SuperLabelNameIncrement(CurrentDoc)
+                NameIncrement(CurrentDoc) += 1
+                ItemToAdd.name = Prefix & NameIncrement(CurrentDoc)
             Else
                 Exit Do
             End If

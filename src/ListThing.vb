@@ -71,11 +71,11 @@ Public Class ListThing
         ' Any other scheme name keeps the current arrow images.
         Select Case Color
             Case "White"
-                Up.Image = Image.FromFile(Application.StartupPath & "\Themes\white\up.bmp")
-                Down.Image = Image.FromFile(Application.StartupPath & "\Themes\white\down.bmp")
+                Up.Image = Image.FromFile(Application.StartupPath & "/Themes/White/up.bmp")
+                Down.Image = Image.FromFile(Application.StartupPath & "/Themes/White/down.bmp")
             Case "Black"
-                Up.Image = Image.FromFile(Application.StartupPath & "\Themes\black\up.bmp")
-                Down.Image = Image.FromFile(Application.StartupPath & "\Themes\black\down.bmp")
+                Up.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/up.bmp")
+                Down.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/down.bmp")
         End Select
     End Sub
 

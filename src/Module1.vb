@@ -192,7 +192,7 @@ Module Module1
         Try
             Dim SettingKey As Microsoft.Win32.RegistryKey
             ' Read setting 
-            SettingKey = My.Computer.Registry.LocalMachine.OpenSubKey("software\Contoso Labs\Page Wunder\")
+            SettingKey = My.Computer.Registry.LocalMachine.OpenSubKey("software\Contoso Labs\Page Wunder")
 
             ' GetValue returns Object, which is converted implicitly to String.
             Return SettingKey.GetValue(SettingName)

@@ -250,9 +250,11 @@ Public Class SuperArtText
                 End If
                 Selected = True
                 DrawSelector = True
+                MyControl = Me
                 ItsContextMenu.Items.Clear()
                 ItsContextMenu.Items.Add("Copy")
                 ItsContextMenu.Items.Add("Cut")
+                ItsContextMenu.Items.Add("Rotate")
                 ItsContextMenu.Show(Me, e.Location)
                 updateblits1 = True
                 Exit Sub

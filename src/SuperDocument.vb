@@ -32,6 +32,44 @@ Public Class SuperDocument
   Private gr As Graphics
     Public GridStep As Int16
     Public History As HistoryLog
+  Private DrawStart As Point
+
+  ''' <summary>
+  ''' A page: its line shapes live in ShapeContainer777 and LineShapeCollection, and its mouse,
+  ''' paint and key events are joined to the handlers below.
+  ''' </summary>
+  Public Sub New()
+    Type = "SuperDocument"
+    GridStep = 25
+    ShowHelperStuff = True
+    History = New HistoryLog
+    LineShapeCollection = New Microsoft.VisualBasic.Collection
+    MyShapeContainer = New PowerPacks.ShapeContainer
+    MyShapeContainer.Name = "ShapeContainer777"
+    Controls.Add(MyShapeContainer)
+    AddHandler MouseClick, AddressOf TheClickEvent
+    AddHandler MouseMove, AddressOf TheMouseMoveEvent
+    AddHandler Paint, AddressOf ThePaintEvent
+    AddHandler MouseUp, AddressOf TheMouseup
+    AddHandler PreviewKeyDown, AddressOf KeyPreview
+  End Sub
+
+  ''' <summary>
+  ''' A press starts the rectangle or line being drawn; a right-click on the empty page offers Paste
+  ''' at that point.
+  ''' </summary>
+  Private Sub SuperDocument_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseDown
+    If DrawRect Or DrawLine Then
+      DrawStart = e.Location
+      DrawRect1 = New Rectangle(e.Location, Size.Empty)
+      dr1 = True
+    ElseIf e.Button = MouseButtons.Right Then
+      PastePoint = e.Location
+      ItsContextMenu.Items.Clear()
+      ItsContextMenu.Items.Add("Paste")
+      ItsContextMenu.Show(Me, e.Location)
+    End If
+  End Sub
 
   Public Sub DrawGrid()
         ' GridStep must be above zero for this loop to end. The Int16 counter limits the page to
@@ -130,6 +168,15 @@ Public Class SuperDocument
     Public Sub TheMouseMoveEvent(ByVal sender As Object, ByVal e As MouseEventArgs)
         If (DrawRect Or DrawLine) = True Then
             CursePos = e.Location
+            ' A line keeps its direction; a rectangle runs from its smaller corner.
+            If dr1 Then
+                If DrawLine Then
+                    DrawRect1 = New Rectangle(DrawStart.X, DrawStart.Y, CursePos.X - DrawStart.X, CursePos.Y - DrawStart.Y)
+                Else
+                    DrawRect1 = Rectangle.FromLTRB(Math.Min(DrawStart.X, CursePos.X), Math.Min(DrawStart.Y, CursePos.Y), Math.Max(DrawStart.X, CursePos.X), Math.Max(DrawStart.Y, CursePos.Y))
+                End If
+                MainEditor.UpdateDrawingSelection()
+            End If
 
             If DrawLine Then
                 ' Refreshing on every move redraws the line preview at the new cursor position.

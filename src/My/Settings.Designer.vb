@@ -43,6 +43,16 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        ' The licence server that RegKey asks; it points at this machine.
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:47113/activate")>  _
+        Public ReadOnly Property LicenseServer() As String
+            Get
+                Return CType(Me("LicenseServer"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -5,9 +5,9 @@ Imports System.Drawing
 ''' Text box placed on an editor page. Mouse handling runs drag and resize loops that pump messages
 ''' with Application.DoEvents until MouseUp clears the shared MoveItem flag.
 ''' </summary>
-Public Class SuperRichTextBox
+Public Class SuperLabel
 #Region "Properties"
-    Inherits RichTextBox
+    Inherits Label
 
     'Declare our local variables
     Public Selected As Boolean
@@ -60,12 +60,36 @@ Public Class SuperRichTextBox
         DrawSelector = False
         ' The group move checks this string; any value other than "SuperLineShape" moves the
         ' object by Left and Top.
-        Type = "SuperRichTextBox"
+        Type = "SuperLabel"
         ScaleFactor = 1
         RoundedCorners = True
     End Sub
 #End Region
    
+    ''' <summary>
+    ''' Sizes the box by the pointer, as SuperArtText.DoRotate rotates: the width and height follow the
+    ''' pointer's travel until MouseUp clears MoveItem or DestroyMouseEvent is raised.
+    ''' </summary>
+    Public Sub DoSize()
+        ItemName = Name
+        MoveItem = True
+        Dim MoveStartX As Integer = Cursor.Position.X
+        Dim MoveStartY As Integer = Cursor.Position.Y
+        Dim OriginalWidth As Integer = Width
+        Dim OriginalHeight As Integer = Height
+        While MoveItem = True
+            Application.DoEvents()
+            If DestroyMouseEvent = True Then
+                DestroyMouseEvent = False
+                Exit While
+            End If
+            Width = Math.Max(10, OriginalWidth + Cursor.Position.X - MoveStartX)
+            Height = Math.Max(10, OriginalHeight + Cursor.Position.Y - MoveStartY)
+            Refresh()
+        End While
+        updateblits1 = True
+    End Sub
+
 #Region "Mouse handling"
     ''' <summary>
     ''' Left press: Ctrl+click adds to the group and drags it, a non-arrow cursor resizes, an arrow
@@ -153,9 +177,11 @@ Public Class SuperRichTextBox
             End Select
         Else 'If control key is not down
             If e.Button = MouseButtons.Right Then
+                MyControl = Me
                 Me.ItsContextMenu.Items.Clear()
                 Me.ItsContextMenu.Items.Add("Copy")
                 Me.ItsContextMenu.Items.Add("Cut")
+                Me.ItsContextMenu.Items.Add("Size")
                 Me.ItsContextMenu.Show(Me, e.Location)
                 updateblits1 = True
                 Exit Sub
