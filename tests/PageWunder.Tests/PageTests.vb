@@ -1,0 +1,79 @@
+<Collection("Editor")>
+Public Class PageTests
+    Private ReadOnly Doc As SuperDocument = Docs(CurrentDoc)
+
+    Private Function DrawLine(ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As SuperLineShape
+        WhileRunning(Sub() Click(MainEditor.Button6),
+                     Sub() Mouse(Doc, "Down", X1, Y1),
+                     Sub() Mouse(Doc, "Move", X2, Y2),
+                     Sub() Mouse(Doc, "Up", X2, Y2))
+        Return Doc.LineShapeCollection(Doc.LineShapeCollection.Count)
+    End Function
+
+    <Fact>
+    Public Sub DrawLineMakesALineFromTheDragInTheSelectedColour()
+        MainEditor.SelectedColor.BackColor = Color.Red
+        Dim Line As SuperLineShape = DrawLine(40, 60, 240, 160)
+        Pump(300)
+        Assert.Equal(New Point(40, 60), Line.StartPoint)
+        Assert.Equal(New Point(240, 160), Line.EndPoint)
+        Assert.Equal(3, Line.BorderWidth)
+        Assert.True(MainEditor.ObjectList.Items.Contains(Line.Name))
+        Assert.Equal(Color.Red.ToArgb(), PixelAt(Doc, 140, 110).ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub ALineIsDraggedLengthenedAndDeletedWithThePointer()
+        Dim Line As SuperLineShape = DrawLine(60, 300, 260, 300)
+        Xdo("mousemove " & At(Doc, 160, 300) & " mousedown 1 sleep 0.3 mousemove " & At(Doc, 170, 320) & " sleep 0.3 mousemove " & At(Doc, 180, 340) & " sleep 0.3 mouseup 1")
+        Assert.Equal(New Point(80, 340), Line.StartPoint)
+        Assert.Equal(New Point(280, 340), Line.EndPoint)
+        Xdo("mousemove " & At(Doc, 278, 340) & " mousedown 1 sleep 0.3 mousemove " & At(Doc, 300, 340) & " sleep 0.3 mousemove " & At(Doc, 320, 340) & " sleep 0.3 mouseup 1")
+        Assert.Equal(New Point(80, 340), Line.StartPoint)
+        Assert.Equal(322, Line.X2)
+        Xdo("mousemove " & At(Doc, 200, 340) & " click 1 key Delete")
+        Assert.DoesNotContain(Line, Doc.LineShapeCollection.Cast(Of SuperLineShape))
+        Assert.False(MainEditor.ObjectList.Items.Contains(Line.Name))
+    End Sub
+
+    <Fact>
+    Public Sub ASecondClickOnDrawLineCancelsIt()
+        Dim Count As Integer = Doc.LineShapeCollection.Count
+        WhileRunning(Sub() Click(MainEditor.Button6), Sub() Click(MainEditor.Button6))
+        Assert.Equal(Count, Doc.LineShapeCollection.Count)
+        Assert.True(cancel)
+    End Sub
+
+    <Fact>
+    Public Sub ViewGridDrawsTheGridAndUntickingRemovesIt()
+        MainEditor.CheckBox1.Checked = True
+        Pump(2000)
+        Assert.Equal(Color.LightBlue.ToArgb(), PixelAt(Doc, Doc.GridStep, 7).ToArgb())
+        MainEditor.CheckBox1.Checked = False
+        Pump(300)
+        Assert.Equal(Color.White.ToArgb(), PixelAt(Doc, Doc.GridStep, 7).ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub TriFoldAndGreetingCardShowTheirGuides()
+        MainEditor.ComboBox1.SelectedIndex = 4
+        Pump(300)
+        Assert.Equal(New Size(1100, 850), Doc.Size)
+        Assert.Equal(Color.LightGray.ToArgb(), PixelAt(Doc, 367, 7).ToArgb())
+        MainEditor.ComboBox1.SelectedIndex = 1
+        Pump(300)
+        Assert.Equal(Color.LightGray.ToArgb(), PixelAt(Doc, 425, 40).ToArgb())
+        MainEditor.ComboBox1.SelectedIndex = 0
+        Pump(300)
+        Assert.Equal(Color.White.ToArgb(), PixelAt(Doc, 425, 40).ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub AClickOnTheEmptyPageSelectsTheBackground()
+        Run(Doc, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 500, 700, 0))
+        Pump(100)
+        Assert.Same(Doc, MyControl)
+        Assert.Equal("[Background]", MainEditor.ObjectList.SelectedItem)
+        Assert.Equal("Width", MainEditor.PropertyList.Rows(1).Cells(0).Value)
+    End Sub
+End Class

@@ -1,0 +1,139 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts the editor once for all tests, as the splash does when its checks pass. Settings go to a
+''' registry of the tests' own, and the theme images to the test host's start folder, where the
+''' editor looks for them.
+''' </summary>
+Public Class EditorFixture
+    Public Shared ReadOnly Registry As String = IO.Path.Combine(IO.Path.GetTempPath(), "pagewunder-tests-registry")
+    Public Shared FirstPage As Size
+
+    Public Sub New()
+        If IO.Directory.Exists(Registry) Then IO.Directory.Delete(Registry, True)
+        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Registry)
+        Dim Source As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(EditorFixture).Assembly.Location), "Themes")
+        For Each File As String In IO.Directory.GetFiles(Source, "*", IO.SearchOption.AllDirectories)
+            Dim Target As String = Application.StartupPath & File.Substring(Source.Length - "/Themes".Length)
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Target))
+            IO.File.Copy(File, Target, True)
+        Next
+        SetSetting("Theme", "Black")
+        MainEditor.Show()
+        Pump(300)
+        FirstPage = Docs(0).Size
+    End Sub
+End Class
+
+<CollectionDefinition("Editor")>
+Public Class EditorCollection
+    Implements ICollectionFixture(Of EditorFixture)
+End Class
+
+Public Module UI
+    ''' <summary>Runs a method of the program that is not public, such as an event handler.</summary>
+    Public Function Run(ByVal Target As Object, ByVal Name As String, ByVal ParamArray Args() As Object) As Object
+        Dim Method As MethodInfo = Target.GetType().GetMethod(Name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
+        Try
+            Return Method.Invoke(Target, Args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    Public Sub Click(ByVal Target As Control)
+        Run(Target, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Raises a mouse event ("Down", "Move" or "Up") on a control at a point of its own.</summary>
+    Public Sub Mouse(ByVal Target As Control, ByVal Kind As String, ByVal X As Integer, ByVal Y As Integer, Optional ByVal Button As MouseButtons = MouseButtons.Left, Optional ByVal Clicks As Integer = 1)
+        Run(Target, "OnMouse" & Kind, New MouseEventArgs(Button, Clicks, X, Y, 0))
+    End Sub
+
+    ''' <summary>
+    ''' Runs Action while a timer takes the steps one by one, as a user acts while the program waits
+    ''' in a loop of its own or in a dialog.
+    ''' </summary>
+    Public Sub WhileRunning(ByVal Action As Action, ByVal ParamArray Steps() As Action)
+        Dim Queue As New Queue(Of Action)(Steps)
+        Dim Ticker As New Timer With {.Interval = 40}
+        AddHandler Ticker.Tick, Sub()
+                                    If Queue.Count = 0 Then
+                                        Ticker.Stop()
+                                    Else
+                                        Queue.Dequeue()()
+                                    End If
+                                End Sub
+        Ticker.Start()
+        Action()
+        Dim Until As Date = Now.AddSeconds(20)
+        Do While Queue.Count > 0 And Now < Until
+            Application.DoEvents()
+        Loop
+        Ticker.Stop()
+    End Sub
+
+    ''' <summary>The dialog that the program waits on, the newest open form.</summary>
+    Public Function Dialog() As Form
+        Return Application.OpenForms(Application.OpenForms.Count - 1)
+    End Function
+
+    ''' <summary>A step that closes the program's dialog with the given answer, after noting its text.</summary>
+    Public Function Answer(ByVal Result As DialogResult, Optional ByVal Seen As List(Of String) = Nothing) As Action
+        Return Sub()
+                   Dim Shown As Form = Dialog()
+                   If Seen IsNot Nothing Then Seen.Add(Shown.Text & " " & String.Join(" ", Shown.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                   Shown.DialogResult = Result
+               End Sub
+    End Function
+
+    Public Sub Pump(ByVal Milliseconds As Integer)
+        Dim Until As Date = Now.AddMilliseconds(Milliseconds)
+        Do While Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Loop
+    End Sub
+
+    ''' <summary>The object of the current page, or line, with the given name.</summary>
+    Public Function Item(ByVal Name As String) As Object
+        For Each c As Control In Docs(CurrentDoc).Controls
+            If c.Name = Name Then Return c
+        Next
+        For Each l As SuperLineShape In Docs(CurrentDoc).LineShapeCollection
+            If l.Name = Name Then Return l
+        Next
+        Return Nothing
+    End Function
+End Module
+
+Public Module Screen
+    ''' <summary>The colour on the screen at a point of a control.</summary>
+    Public Function PixelAt(ByVal Target As Control, ByVal X As Integer, ByVal Y As Integer) As Color
+        Dim At As Point = Target.PointToScreen(New Point(X, Y))
+        Using Shot As New Bitmap(1, 1)
+            Using g As Graphics = Graphics.FromImage(Shot)
+                g.CopyFromScreen(At, Point.Empty, New Size(1, 1))
+            End Using
+            Return Shot.GetPixel(0, 0)
+        End Using
+    End Function
+
+    ''' <summary>Acts on the X display as a user does, with xdotool, while the program runs.</summary>
+    Public Sub Xdo(ByVal Arguments As String)
+        Dim Tool As Process = Process.Start(New ProcessStartInfo("xdotool", Arguments) With {.UseShellExecute = False})
+        Do Until Tool.HasExited
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Loop
+        Pump(200)
+    End Sub
+
+    ''' <summary>xdotool's words for the screen position of a point of a control.</summary>
+    Public Function At(ByVal Target As Control, ByVal X As Integer, ByVal Y As Integer) As String
+        Dim p As Point = Target.PointToScreen(New Point(X, Y))
+        Return p.X & " " & p.Y
+    End Function
+End Module
