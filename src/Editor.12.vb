@@ -142,6 +142,7 @@ Partial Public Class Editor
             ControlsToCopy.Clear()
             For Each Control As Object In SelectedObjects
                 ControlsToCopy.Add(Control)
+                ControlToCopy = Control
             Next
 
             If ControlToCopy.type = "SuperLineShape" Then
@@ -156,14 +157,12 @@ Partial Public Class Editor
 
 
                     If line1.Name = ControlToCopy.Name Then
+                        b = line1.BorderColor
 
                         Dim i As Short
                         For i = 0 To Docs(CurrentDoc).MyShapeContainer.Controls.Count - 1S
 
                             If line1.Name = Docs(CurrentDoc).MyShapeContainer.Controls.Item(i).Name Then
-
-                                b = line1.BorderColor
-
                                 Docs(CurrentDoc).MyShapeContainer.Controls.RemoveAt(i)
                             End If
 

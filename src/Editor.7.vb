@@ -130,6 +130,7 @@ Partial Public Class Editor
             If zord.Cells(0).Value = Key Then
                 ZorderNum = CShort(zord.Cells(1).Value)
                 Zorder1.Rows.Remove(zord)
+                Exit For
             End If
         Next
 

@@ -61,6 +61,8 @@ Public Class SuperLabel
         ' The group move checks this string; any value other than "SuperLineShape" moves the
         ' object by Left and Top.
         Type = "SuperLabel"
+        ' The arrow, as Windows gives a label, so that a press drags the box.
+        Cursor = Cursors.Arrow
         ScaleFactor = 1
         RoundedCorners = True
     End Sub

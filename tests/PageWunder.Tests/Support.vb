@@ -39,7 +39,8 @@ Public Module UI
         Try
             Return Method.Invoke(Target, Args)
         Catch ex As TargetInvocationException
-            Throw ex.InnerException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            Throw
         End Try
     End Function
 
