@@ -402,6 +402,8 @@ Partial Public Class Editor
         End While
         If Text3dName <> "Cancel" Then
             ObjectList.Items.Add(Text3dName)
+            ' Under Mono the sorted list re-selects its selected item when one is added before it.
+            MyControl = Docs(CurrentDoc).Controls(Text3dName)
             AddZorder(Text3dName)
             UnSelectControls()
             SelectedObjects.Add(MyControl, Nothing)

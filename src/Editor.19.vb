@@ -38,8 +38,7 @@ Partial Public Class Editor
     Private Function PropertyText(ByVal Setting As String, ByVal Member As String) As String
         If MyControl.type = "SuperDocument" And Setting = "Name" Then Return "[Background]"
         Dim Value As Object = CallByName(MyControl, Member, CallType.Get)
-        If Setting = "Font" Then Return Value.Name
-        If Setting = "Font Size" Then Return Value.Size
+        If TypeOf Value Is Font Then Return If(Setting = "Font Size", Value.Size, Value.Name)
         If TypeOf Value Is Color Then Return CType(Value, Color).Name
         Return CStr(If(Value, ""))
     End Function

@@ -3,6 +3,7 @@ Public Class PageTests
     Private ReadOnly Doc As SuperDocument = Docs(CurrentDoc)
 
     Private Function DrawLine(ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As SuperLineShape
+        ParkPointer()
         WhileRunning(Sub() Click(MainEditor.Button6),
                      Sub() Mouse(Doc, "Down", X1, Y1),
                      Sub() Mouse(Doc, "Move", X2, Y2),

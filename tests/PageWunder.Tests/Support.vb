@@ -58,23 +58,41 @@ Public Module UI
     ''' in a loop of its own or in a dialog.
     ''' </summary>
     Public Sub WhileRunning(ByVal Action As Action, ByVal ParamArray Steps() As Action)
-        Dim Queue As New Queue(Of Action)(Steps)
+        Dim Pending As New List(Of Action)(Steps)
         Dim Ticker As New Timer With {.Interval = 40}
         AddHandler Ticker.Tick, Sub()
-                                    If Queue.Count = 0 Then
+                                    If Pending.Count = 0 Then
                                         Ticker.Stop()
-                                    Else
-                                        Queue.Dequeue()()
+                                        Exit Sub
                                     End If
+                                    Dim [Step] As Action = Pending(0)
+                                    Pending.RemoveAt(0)
+                                    Try
+                                        [Step]()
+                                    Catch ex As NotReady
+                                        Pending.Insert(0, [Step])
+                                    End Try
                                 End Sub
         Ticker.Start()
         Action()
         Dim Until As Date = Now.AddSeconds(20)
-        Do While Queue.Count > 0 And Now < Until
+        Do While Pending.Count > 0 And Now < Until
             Application.DoEvents()
         Loop
         Ticker.Stop()
     End Sub
+
+    ''' <summary>A step finds what it acts on not there yet, and is taken again at the next tick.</summary>
+    Public Class NotReady
+        Inherits Exception
+    End Class
+
+    ''' <summary>The open form that fits; NotReady while the program has not opened it yet.</summary>
+    Public Function WaitForForm(ByVal Fits As Func(Of Form, Boolean)) As Form
+        Dim Found As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) Fits(f) AndAlso f.Visible)
+        If Found Is Nothing Then Throw New NotReady
+        Return Found
+    End Function
 
     ''' <summary>The dialog that the program waits on, the newest open form.</summary>
     Public Function Dialog() As Form
@@ -89,6 +107,12 @@ Public Module UI
                    Shown.DialogResult = Result
                End Sub
     End Function
+
+    ''' <summary>Moves the real pointer off the editor, so that it sends no moves of its own.</summary>
+    Public Sub ParkPointer()
+        Cursor.Position = Point.Empty
+        Pump(50)
+    End Sub
 
     Public Sub Pump(ByVal Milliseconds As Integer)
         Dim Until As Date = Now.AddMilliseconds(Milliseconds)
@@ -136,5 +160,57 @@ Public Module Screen
     Public Function At(ByVal Target As Control, ByVal X As Integer, ByVal Y As Integer) As String
         Dim p As Point = Target.PointToScreen(New Point(X, Y))
         Return p.X & " " & p.Y
+    End Function
+End Module
+
+Public Module Objects
+    ''' <summary>A small picture file of one colour, for the file dialogs.</summary>
+    Public Function PictureFile(ByVal Fill As Color) As String
+        Dim Path As String = IO.Path.Combine(IO.Path.GetTempPath(), "pagewunder-" & Fill.Name & ".png")
+        Using Picture As New Bitmap(40, 30)
+            Using g As Graphics = Graphics.FromImage(Picture)
+                g.Clear(Fill)
+            End Using
+            Picture.Save(Path, Imaging.ImageFormat.Png)
+        End Using
+        Return Path
+    End Function
+
+    Private Iterator Function AllControls(ByVal Parent As Control) As IEnumerable(Of Control)
+        For Each Child As Control In Parent.Controls
+            Yield Child
+            For Each Inner As Control In AllControls(Child)
+                Yield Inner
+            Next
+        Next
+    End Function
+
+    ''' <summary>
+    ''' A step that types a path into the file dialog that the program waits on and presses its
+    ''' Open or Save button.
+    ''' </summary>
+    Public Function ChooseFile(ByVal Path As String) As Action
+        Return Sub()
+                   Dim Shown As Form = WaitForForm(Function(f) f.GetType().Name = "DialogForm")
+                   AllControls(Shown).Where(Function(c) c.GetType() Is GetType(ComboBox)).ElementAt(1).Text = Path
+                   AllControls(Shown).OfType(Of Button).First(Function(b) b.Text = "Open" Or b.Text = "Save").PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>The picture tool (Button2) with a picture file chosen.</summary>
+    Public Function AddPicture(ByVal Fill As Color) As SuperPictureBox
+        WhileRunning(Sub() Click(MainEditor.Button2), ChooseFile(PictureFile(Fill)))
+        Return MyControl
+    End Function
+
+    ''' <summary>The 3D-text tool (Button3) with a text entered and OK.</summary>
+    Public Function Add3dText(ByVal Text As String) As Super3dText
+        WhileRunning(Sub() Click(MainEditor.Button3),
+                     Sub()
+                         Dim Form As _3dText = WaitForForm(Function(f) TypeOf f Is _3dText)
+                         Form.TextBox2.Text = Text
+                         Form.OKButton.PerformClick()
+                     End Sub)
+        Return MyControl
     End Function
 End Module

@@ -5,6 +5,7 @@ Public Class TextTests
     ''' <summary>The text tool (Button1) or the art-text tool (Button5), then a drag on the page.</summary>
     Public Shared Function AddByDragging(ByVal Tool As Button, ByVal Area As Rectangle) As Object
         Dim Doc As SuperDocument = Docs(CurrentDoc)
+        ParkPointer()
         WhileRunning(Sub() Click(Tool),
                      Sub() Mouse(Doc, "Down", Area.Right, Area.Bottom),
                      Sub() Mouse(Doc, "Move", Area.Left, Area.Top),
