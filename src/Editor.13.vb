@@ -7,9 +7,11 @@ Partial Public Class Editor
     Private Sub PrintDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDoc.PrintPage
         Dim bRect12 As New RectangleF
         bRect12 = e.Graphics.VisibleClipBounds
+        ' Mono's printer graphics has no clip of its own: there the page is the area to draw on.
+        If bRect12.IsEmpty Then bRect12 = e.PageBounds
         Dim cp12 As New PointF(CSng(bRect12.Width / 2 - DocumentToPrint.Width / 2), CSng(bRect12.Height / 2 - DocumentToPrint.Height / 2))
-        Dim width12 As Short = (e.Graphics.VisibleClipBounds.Width)
-        Dim height12 As Short = (e.Graphics.VisibleClipBounds.Height)
+        Dim width12 As Short = (bRect12.Width)
+        Dim height12 As Short = (bRect12.Height)
         Dim NewBitmap12 As New Bitmap(width12, height12)
 
         ' Only a document exactly 1100 wide is turned. RotateFlip changes DocumentToPrint itself,
@@ -67,6 +69,8 @@ Partial Public Class Editor
 
         ' The document is copied one container-sized tile at a time. For each tile it is scrolled
         ' so that tile fills the container, repainted, then copied to the same offset in memImage.
+        ' Under Mono the scrolled page is painted on screen only once its events are handled, hence
+        ' the DoEvents before each copy.
         Dim RowOuterLoop12 As Integer = height12 \ DocumentContainer.Height
         Dim RowRemainder12 As Single = height12 Mod DocumentContainer.Height
 
@@ -88,6 +92,7 @@ Partial Public Class Editor
                 y12 = CShort(Rowindex22 * DocumentContainer.Height)
                 Docs(CurrentDoc).Top = -(y12)
                 DocumentContainer.Refresh()
+                Application.DoEvents()
                 BitBlt(hdc, x12, y12, DocumentContainer.Width, DocumentContainer.Height, hdcDest, 0, 0, 13369376)
             Next
 
@@ -98,6 +103,7 @@ Partial Public Class Editor
 
                 Docs(CurrentDoc).Top = -(y12)
                 DocumentContainer.Refresh()
+                Application.DoEvents()
                 BitBlt(hdc, x12, y12, DocumentContainer.Width, DocumentContainer.Height, hdcDest, 0, CType(DocumentContainer.Height - RowRemainder12, Int32), 13369376)
             End If
         Next
@@ -108,12 +114,14 @@ Partial Public Class Editor
                 y12 = CShort(Rowindex22 * DocumentContainer.Height)
                 Docs(CurrentDoc).Top = -(y12)
                 DocumentContainer.Refresh()
+                Application.DoEvents()
                 BitBlt(hdc, x12, y12, DocumentContainer.Width, DocumentContainer.Height, hdcDest, CType(DocumentContainer.Width - ColRemainder12, Int32), 0, 13369376)
             Next
             If RowRemainder12 > 0 Then
                 y12 = CShort(RowOuterLoop12 * DocumentContainer.Height + RowRemainder12)
                 Docs(CurrentDoc).Top = -(y12)
                 DocumentContainer.Refresh()
+                Application.DoEvents()
 
                 BitBlt(hdc, x12, y12, DocumentContainer.Width, DocumentContainer.Height, hdcDest, CType(DocumentContainer.Width - ColRemainder12, Int32), CType(DocumentContainer.Height - RowRemainder12, Int32), 13369376)
 

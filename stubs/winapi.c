@@ -1,6 +1,7 @@
 /* Stand-in for the user32 and gdi32 functions that Page Wunder calls and Mono does not serve
- * (GetAsyncKeyState, LockWindowUpdate, PrintWindow, StretchBlt). Built as libwinapi.so and mapped
- * in PageWunder.exe.config; BitBlt keeps coming from libgdiplus. */
+ * (GetAsyncKeyState, LockWindowUpdate, PrintWindow, StretchBlt), and for BitBlt, whose libgdiplus
+ * version copies a window as it was at the first copy, however often the page scrolls between the
+ * copies. Built as libwinapi.so and mapped in PageWunder.exe.config. */
 #include <X11/Xlib.h>
 #include <X11/keysym.h>
 #include <cairo.h>
@@ -56,6 +57,7 @@ int StretchBlt(graphics_head *dest, int xd, int yd, int wd, int hd,
     cairo_t *ct = dest->ct;
     cairo_surface_t *source = cairo_get_target(src->ct);
     cairo_surface_flush(source);
+    cairo_surface_mark_dirty(source);
     cairo_save(ct);
     cairo_identity_matrix(ct);
     cairo_rectangle(ct, xd, yd, wd, hd);
@@ -67,4 +69,10 @@ int StretchBlt(graphics_head *dest, int xd, int yd, int wd, int hd,
     cairo_paint(ct);
     cairo_restore(ct);
     return 1;
+}
+
+/* Copies a rectangle of the source, as it is now, to the same size in the destination. */
+int BitBlt(graphics_head *dest, int xd, int yd, int w, int h, graphics_head *src, int xs, int ys, unsigned int rop)
+{
+    return StretchBlt(dest, xd, yd, w, h, src, xs, ys, w, h, rop);
 }

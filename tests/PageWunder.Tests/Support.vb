@@ -176,7 +176,7 @@ Public Module Objects
         Return Path
     End Function
 
-    Private Iterator Function AllControls(ByVal Parent As Control) As IEnumerable(Of Control)
+    Public Iterator Function AllControls(ByVal Parent As Control) As IEnumerable(Of Control)
         For Each Child As Control In Parent.Controls
             Yield Child
             For Each Inner As Control In AllControls(Child)
