@@ -1,6 +1,6 @@
 ' Stand-in for the Managed DirectX renderer that the 3D-text dialog was written for, which is not
 ' rebuilt here. It draws the text with GDI+: the outline of the text is turned in three dimensions,
-' projected, pushed back once for each step of extrusion in a darker shade, and its face is filled
+' seen straight on, pushed back once for each step of extrusion in a darker shade, and its face is filled
 ' with the colour or the texture, lit by the angle between the face and the light.
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
@@ -35,18 +35,14 @@ Public Class Text3DRenderer
                        Dim x2 As Double = x * Math.Cos(ay) + z1 * Math.Sin(ay), z2 As Double = -x * Math.Sin(ay) + z1 * Math.Cos(ay)
                        Return New Double() {x2 * Math.Cos(az) - y1 * Math.Sin(az), x2 * Math.Sin(az) + y1 * Math.Cos(az), z2}
                    End Function
-        Dim eye As Double = 4 * Math.Max(bounds.Width, bounds.Height)
-        Dim project = Function(p As PointF, z As Single) As PointF
-                          Dim r As Double() = turn(p.X - cx, p.Y - cy, z)
-                          Dim scale As Double = eye / Math.Max(eye / 10, eye + r(2))
-                          Return New PointF(CSng(r(0) * scale), CSng(r(1) * scale))
-                      End Function
+        ' Each layer of the extrusion is the outline turned and seen straight on: for a flat layer that
+        ' is one affine transform, from where the turned axes point.
+        Dim ax1 As Double() = turn(1, 0, 0), ay1 As Double() = turn(0, 1, 0), az1 As Double() = turn(0, 0, 1)
         Dim layer = Function(z As Single) As GraphicsPath
-                        Dim pts As PointF() = path.PathPoints
-                        For i As Integer = 0 To pts.Length - 1
-                            pts(i) = project(pts(i), z)
-                        Next
-                        Return New GraphicsPath(pts, path.PathTypes, path.FillMode)
+                        Dim l As GraphicsPath = CType(path.Clone(), GraphicsPath)
+                        l.Transform(New Matrix(CSng(ax1(0)), CSng(ax1(1)), CSng(ay1(0)), CSng(ay1(1)),
+                                               CSng(-ax1(0) * cx - ay1(0) * cy + az1(0) * z), CSng(-ax1(1) * cx - ay1(1) * cy + az1(1) * z)))
+                        Return l
                     End Function
 
         ' The face's brightness follows the angle between its normal and the light.

@@ -1,0 +1,65 @@
+<Collection("Editor")>
+Public Class UndoTests
+    Private Sub DragBy(ByVal Target As Control, ByVal X As Integer, ByVal Y As Integer, ByVal DX As Integer, ByVal DY As Integer)
+        Xdo("mousemove " & At(Target, X, Y) & " sleep 0.2 mousedown 1 sleep 0.3 mousemove " & At(Target, X + DX \ 2, Y + DY \ 2) &
+            " sleep 0.3 mousemove " & At(Target, X + DX, Y + DY) & " sleep 0.3 mouseup 1 sleep 0.3 mousemove_relative 3 3")
+        ParkPointer()
+    End Sub
+
+    <Fact>
+    Public Sub UndoAndRedoAMove()
+        Dim Picture As SuperPictureBox = AddPicture(Color.Orange)
+        Picture.Location = New Point(300, 150)
+        Pump(100)
+        DragBy(Picture, 20, 15, 40, 30)
+        Assert.Equal(New Point(340, 180), Picture.Location)
+        Click(MainEditor.UndoMoves)
+        Assert.Equal(New Point(300, 150), Picture.Location)
+        Click(MainEditor.RedoMoves)
+        Assert.Equal(New Point(340, 180), Picture.Location)
+    End Sub
+
+    <Fact>
+    Public Sub UndoAndRedoAResize()
+        Dim Picture As SuperPictureBox = AddPicture(Color.Purple)
+        Picture.Location = New Point(50, 150)
+        Pump(100)
+        ' The corner follows the pointer's X until the pointer next moves after the release (+3).
+        DragBy(Picture, Picture.Width - 2, Picture.Height - 2, 30, 30)
+        Assert.Equal(New Size(73, 63), Picture.Size)
+        Click(MainEditor.UndoMoves)
+        Assert.Equal(New Size(40, 30), Picture.Size)
+        Click(MainEditor.RedoMoves)
+        Assert.Equal(New Size(73, 63), Picture.Size)
+    End Sub
+
+    <Fact>
+    Public Sub SeveralMovesAreUndoneInReverseOrder()
+        Dim Picture As SuperPictureBox = AddPicture(Color.Brown)
+        Picture.Location = New Point(200, 300)
+        Pump(100)
+        DragBy(Picture, 20, 15, 30, 0)
+        DragBy(Picture, 20, 15, 0, 40)
+        Assert.Equal(New Point(230, 340), Picture.Location)
+        Click(MainEditor.UndoMoves)
+        Assert.Equal(New Point(230, 300), Picture.Location)
+        Click(MainEditor.UndoMoves)
+        Assert.Equal(New Point(200, 300), Picture.Location)
+    End Sub
+
+    <Fact>
+    Public Sub TheLogKeepsTheNewest21Records()
+        Dim Log As New HistoryLog
+        For i As Integer = 1 To 25
+            Log.Add("Item" & i, "Move", i & ":0", i + 1 & ":0")
+        Next
+        Log.Index = 20
+        Log.GetRecord()
+        Assert.Equal("Item25", Log.ControlName)
+        Log.Index = 0
+        Log.GetRecord()
+        Assert.Equal("Item5", Log.ControlName)
+        Assert.Equal("5:0", Log.AFrom)
+        Assert.Equal("6:0", Log.ATo)
+    End Sub
+End Class
