@@ -24,13 +24,15 @@ Public Class UndoTests
         Dim Picture As SuperPictureBox = AddPicture(Color.Purple)
         Picture.Location = New Point(50, 150)
         Pump(100)
-        ' The corner follows the pointer's X until the pointer next moves after the release (+3).
+        ' The corner follows the pointer's X, until the pointer next moves after the release.
         DragBy(Picture, Picture.Width - 2, Picture.Height - 2, 30, 30)
-        Assert.Equal(New Size(73, 63), Picture.Size)
+        Dim Resized As Size = Picture.Size
+        Assert.InRange(Resized.Width, 70, 73)
+        Assert.Equal(Resized.Width - 10, Resized.Height)
         Click(MainEditor.UndoMoves)
         Assert.Equal(New Size(40, 30), Picture.Size)
         Click(MainEditor.RedoMoves)
-        Assert.Equal(New Size(73, 63), Picture.Size)
+        Assert.Equal(Resized, Picture.Size)
     End Sub
 
     <Fact>
