@@ -59,14 +59,27 @@ Public Module UI
     ''' </summary>
     Public Sub WhileRunning(ByVal Action As Action, ByVal ParamArray Steps() As Action)
         Dim Pending As New List(Of Action)(Steps)
+        NextStep(Pending)
+        Action()
+        Dim Until As Date = Now.AddSeconds(20)
+        Do While Pending.Count > 0 And Now < Until
+            Application.DoEvents()
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Takes the first pending step from a timer of its own, after starting the timer for the rest, so
+    ''' that the rest go on while the step waits in a dialog.
+    ''' </summary>
+    Private Sub NextStep(ByVal Pending As List(Of Action))
         Dim Ticker As New Timer With {.Interval = 40}
         AddHandler Ticker.Tick, Sub()
-                                    If Pending.Count = 0 Then
-                                        Ticker.Stop()
-                                        Exit Sub
-                                    End If
+                                    Ticker.Stop()
+                                    Ticker.Dispose()
+                                    If Pending.Count = 0 Then Exit Sub
                                     Dim [Step] As Action = Pending(0)
                                     Pending.RemoveAt(0)
+                                    NextStep(Pending)
                                     Try
                                         [Step]()
                                     Catch ex As NotReady
@@ -74,12 +87,6 @@ Public Module UI
                                     End Try
                                 End Sub
         Ticker.Start()
-        Action()
-        Dim Until As Date = Now.AddSeconds(20)
-        Do While Pending.Count > 0 And Now < Until
-            Application.DoEvents()
-        Loop
-        Ticker.Stop()
     End Sub
 
     ''' <summary>A step finds what it acts on not there yet, and is taken again at the next tick.</summary>

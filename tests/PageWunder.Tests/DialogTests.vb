@@ -1,0 +1,114 @@
+Imports Microsoft.Win32
+
+<Collection("Editor")>
+Public Class DialogTests
+    Private Shared ReadOnly Stubs As String = FindStubs()
+    Private Shared ReadOnly BrowserLog As String = IO.Path.Combine(IO.Path.GetTempPath(), "pagewunder-iexplore.log")
+
+    Private Shared Function FindStubs() As String
+        Dim Folder As String = IO.Path.GetDirectoryName(GetType(DialogTests).Assembly.Location)
+        Do Until IO.Directory.Exists(IO.Path.Combine(Folder, "stubs"))
+            Folder = IO.Path.GetDirectoryName(Folder)
+        Loop
+        Return IO.Path.Combine(Folder, "stubs")
+    End Function
+
+    Public Sub New()
+        ' The browser stand-in in stubs/ takes the place of iexplore.exe, as the README starts it.
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(Stubs) Then
+            Environment.SetEnvironmentVariable("PATH", Stubs & ":" & Environment.GetEnvironmentVariable("PATH"))
+        End If
+        Environment.SetEnvironmentVariable("IEXPLORE_LOG", BrowserLog)
+        IO.File.Delete(BrowserLog)
+    End Sub
+
+    Private Shared Sub ForgetTheInstall()
+        Registry.LocalMachine.DeleteSubKeyTree("software\Contoso Labs", False)
+    End Sub
+
+    ''' <summary>The text of a message box that the program shows.</summary>
+    Private Shared Function MessageOf(ByVal Shown As Form) As String
+        Return String.Join(" ", Shown.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                                Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(Shown))))
+    End Function
+
+    ''' <summary>A step that closes the message box that the program waits on, after noting its text.</summary>
+    Private Shared Function Reply(ByVal Result As DialogResult, ByVal Seen As List(Of String)) As Action
+        Return Sub()
+                   Dim Shown As Form = WaitForForm(Function(f) f.GetType().Name = "MessageBoxForm")
+                   Seen.Add(MessageOf(Shown))
+                   Shown.DialogResult = Result
+               End Sub
+    End Function
+
+    Private Shared Function Press(Of T As Form)(ByVal Which As Func(Of T, Button)) As Action
+        Return Sub() Which(CType(WaitForForm(Function(f) TypeOf f Is T), T)).PerformClick()
+    End Function
+
+    Private Shared Sub Start(ByVal ParamArray Steps() As Action)
+        Dim Shown As New Splash
+        WhileRunning(Sub() Shown.Show(), Steps)
+        Shown.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AFirstStartAsksForTheLicenceAndTheThemeThenASecondStartDoesNot()
+        ForgetTheInstall()
+        Dim Seen As New List(Of String)
+        Try
+            Start(Press(Of LicenseAgreement)(Function(f) f.AgreeButton), Press(Of SelectTheme)(Function(f) f.WhiteButton),
+                  Reply(DialogResult.OK, Seen), Reply(DialogResult.No, Seen))
+            Assert.Equal("Agreed", GetSetting("LA"))
+            Assert.Equal("White", GetSetting("Theme"))
+            Assert.Equal(Date.Today, CDate(GetSetting("InstDate")))
+            Assert.Contains("This is day 1 of Your 30 day trial period", Seen(0))
+            Assert.Contains("Do you have a registration key", Seen(1))
+            Seen.Clear()
+            Start(Reply(DialogResult.OK, Seen), Reply(DialogResult.No, Seen))
+            Assert.Contains("This is day 1", Seen(0))
+            Assert.Equal(2, Seen.Count)
+        Finally
+            SetSetting("Theme", "Black")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyKeyIsRejectedBeforeAnyRequest()
+        ForgetTheInstall()
+        Dim Seen As New List(Of String)
+        Dim Dialog As New RegKey
+        WhileRunning(Sub() Dialog.ShowDialog(), Press(Of RegKey)(Function(f) f.ActivateButton), Reply(DialogResult.OK, Seen), Press(Of RegKey)(Function(f) f.CloseButton))
+        Assert.Contains("Please enter your registration key", Seen.Single())
+        Assert.Null(GetSetting("ACT"))
+    End Sub
+
+    <Fact>
+    Public Sub AKeyIsRefusedWhenTheLicenceServerDoesNotAccept()
+        ForgetTheInstall()
+        Dim Seen As New List(Of String)
+        Dim Dialog As New RegKey
+        Dialog.KeyBox.Text = "ABCD-1234-EFGH"
+        WhileRunning(Sub() Dialog.ShowDialog(), Press(Of RegKey)(Function(f) f.ActivateButton), Reply(DialogResult.OK, Seen), Press(Of RegKey)(Function(f) f.CloseButton))
+        Assert.Contains("could not be activated", Seen.Single())
+        Assert.Null(GetSetting("ACT"))
+    End Sub
+
+    <Fact>
+    Public Sub AfterThirtyDaysTheTrialIsOverAndTheSiteIsOffered()
+        ForgetTheInstall()
+        SetSetting("LA", "Agreed")
+        SetSetting("InstDate", Date.Today.AddDays(-31))
+        Dim Seen As New List(Of String)
+        Start(Reply(DialogResult.Yes, Seen), Reply(DialogResult.Yes, Seen), Press(Of RegKey)(Function(f) f.CloseButton))
+        Assert.Contains("Your 30 day trial is over", Seen(0))
+        Pump(500)
+        Assert.Contains("http://www.site-builder.example", IO.File.ReadAllText(BrowserLog))
+    End Sub
+
+    <Fact>
+    Public Sub TheHelpLinkOpensTheHelpSite()
+        Run(MainEditor, "Link_Help_LinkClicked", MainEditor.Link_Help, Nothing)
+        Pump(500)
+        Assert.Contains("http://www.help-site.example/help", IO.File.ReadAllText(BrowserLog))
+    End Sub
+End Class
