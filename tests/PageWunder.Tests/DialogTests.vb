@@ -105,6 +105,44 @@ Public Class DialogTests
         Assert.Contains("http://www.site-builder.example", IO.File.ReadAllText(BrowserLog))
     End Sub
 
+    ''' <summary>
+    ''' Starts the program as a user does, with a registry of its own holding the given settings.
+    ''' </summary>
+    Private Shared Function StartProgram(ByVal Settings As String) As Process
+        Dim Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "pagewunder-child-registry")
+        If IO.Directory.Exists(Folder) Then IO.Directory.Delete(Folder, True)
+        Dim Key As String = IO.Path.Combine(Folder, "LocalMachine/software/contoso labs/page wunder")
+        IO.Directory.CreateDirectory(Key)
+        IO.File.WriteAllText(IO.Path.Combine(Key, "values.xml"), "<values>" & Settings & "</values>")
+        Dim Info As New ProcessStartInfo("mono", """" & GetType(Splash).Assembly.Location & """") With {.UseShellExecute = False}
+        Info.EnvironmentVariables("MONO_REGISTRY_PATH") = Folder
+        Info.EnvironmentVariables("PATH") = Environment.GetEnvironmentVariable("PATH")
+        Info.EnvironmentVariables("IEXPLORE_LOG") = BrowserLog
+        Return Process.Start(Info)
+    End Function
+
+    Private Shared Function Setting(ByVal Name As String, ByVal Value As String) As String
+        Return "<value name=""" & Name & """ type=""string"">" & Value & "</value>"
+    End Function
+
+    <Fact>
+    Public Sub DeclineEndsTheProgram()
+        Using Program As Process = StartProgram("")
+            Xdo("search --sync --name ""Page Wunder Licence Agreement"" mousemove --window %1 430 282 click 1")
+            Assert.True(Program.WaitForExit(15000))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NoKeyAfterTheTrialEndsTheProgram()
+        Using Program As Process = StartProgram(Setting("LA", "Agreed") & Setting("Theme", "Black") & Setting("InstDate", CStr(Date.Today.AddDays(-31))))
+            Xdo("search --sync --name ""Trial Period Expired"" windowfocus --sync key Return")
+            Xdo("search --sync --name ""Go Retail!"" windowfocus --sync key Tab space")
+            Assert.True(Program.WaitForExit(15000))
+        End Using
+        Assert.Contains("http://www.site-builder.example", IO.File.ReadAllText(BrowserLog))
+    End Sub
+
     <Fact>
     Public Sub TheHelpLinkOpensTheHelpSite()
         Run(MainEditor, "Link_Help_LinkClicked", MainEditor.Link_Help, Nothing)

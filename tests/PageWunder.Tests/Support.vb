@@ -155,7 +155,7 @@ Public Module Screen
 
     ''' <summary>Acts on the X display as a user does, with xdotool, while the program runs.</summary>
     Public Sub Xdo(ByVal Arguments As String)
-        Dim Tool As Process = Process.Start(New ProcessStartInfo("xdotool", Arguments) With {.UseShellExecute = False})
+        Dim Tool As Process = Process.Start(New ProcessStartInfo("timeout", "20 xdotool " & Arguments) With {.UseShellExecute = False})
         Do Until Tool.HasExited
             Application.DoEvents()
             Threading.Thread.Sleep(5)
