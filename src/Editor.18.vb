@@ -53,22 +53,16 @@ Partial Public Class Editor
         updateblits1 = True
     End Sub
 
-    Private Sub LeftJustify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LeftJustify.Click
-        LeftJustify.BorderStyle = BorderStyle.FixedSingle
+    ''' <summary>
+    ''' LeftJustify and CenterJustify, as RightJustify_Click: the chosen button is highlighted and the
+    ''' selected object's text takes that alignment.
+    ''' </summary>
+    Private Sub Justify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LeftJustify.Click, CenterJustify.Click
+        LeftJustify.BorderStyle = If(sender Is LeftJustify, BorderStyle.FixedSingle, BorderStyle.None)
+        CenterJustify.BorderStyle = If(sender Is CenterJustify, BorderStyle.FixedSingle, BorderStyle.None)
         RightJustify.BorderStyle = BorderStyle.None
-        CenterJustify.BorderStyle = BorderStyle.None
         If Not IsNothing(MyControl) Then
-            MyControl.textalign = ContentAlignment.MiddleLeft
-            updateblits1 = True
-        End If
-    End Sub
-
-    Private Sub CenterJustify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CenterJustify.Click
-        LeftJustify.BorderStyle = BorderStyle.None
-        RightJustify.BorderStyle = BorderStyle.None
-        CenterJustify.BorderStyle = BorderStyle.FixedSingle
-        If Not IsNothing(MyControl) Then
-            MyControl.textalign = ContentAlignment.MiddleCenter
+            MyControl.textalign = If(sender Is LeftJustify, ContentAlignment.MiddleLeft, ContentAlignment.MiddleCenter)
             updateblits1 = True
         End If
     End Sub

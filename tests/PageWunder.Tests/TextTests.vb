@@ -73,11 +73,13 @@ Public Class TextTests
         Assert.Equal(Color.Yellow, Box.BackColor)
     End Sub
 
-    <Fact>
-    Public Sub SizeFromTheMenuFollowsThePointerUntilTheMouseIsReleased()
-        Dim Box As SuperLabel = AddByDragging(MainEditor.Button1, New Rectangle(50, 600, 100, 40))
-        Mouse(Box, "Down", 5, 5, MouseButtons.Right)
-        Assert.True(MainEditor.Menu_RightClick.Items.Cast(Of ToolStripItem).Any(Function(i) i.Text = "Size"))
+    ''' <summary>
+    ''' Right-clicks the object, checks that its menu offers the choice, takes it, moves the pointer
+    ''' and releases the mouse on the object.
+    ''' </summary>
+    Private Sub FromTheMenu(ByVal Target As Control, ByVal Choice As String, ByVal DX As Integer, ByVal DY As Integer)
+        Mouse(Target, "Down", 5, 5, MouseButtons.Right)
+        Assert.True(MainEditor.Menu_RightClick.Items.Cast(Of ToolStripItem).Any(Function(i) i.Text = Choice))
         MainEditor.Menu_RightClick.Close()
         Dim Start As Point = Cursor.Position
         ' As after a drag that the object's own MouseUp ended; Timer2 would end the loop at once
@@ -85,33 +87,25 @@ Public Class TextTests
         DestroyMouseEvent = False
         MainEditor.Timer2.Stop()
         Try
-            WhileRunning(Sub() Run(MainEditor, "Menu_RightClick_ItemClicked", MainEditor.Menu_RightClick, New ToolStripItemClickedEventArgs(New ToolStripMenuItem("Size"))),
-                         Sub() Cursor.Position = New Point(Start.X + 30, Start.Y + 20),
-                         Sub() Mouse(Box, "Up", 5, 5))
+            WhileRunning(Sub() Run(MainEditor, "Menu_RightClick_ItemClicked", MainEditor.Menu_RightClick, New ToolStripItemClickedEventArgs(New ToolStripMenuItem(Choice))),
+                         Sub() Cursor.Position = New Point(Start.X + DX, Start.Y + DY),
+                         Sub() Mouse(Target, "Up", 5, 5))
         Finally
             MainEditor.Timer2.Start()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub SizeFromTheMenuFollowsThePointerUntilTheMouseIsReleased()
+        Dim Box As SuperLabel = AddByDragging(MainEditor.Button1, New Rectangle(50, 600, 100, 40))
+        FromTheMenu(Box, "Size", 30, 20)
         Assert.Equal(New Size(130, 60), Box.Size)
     End Sub
 
     <Fact>
     Public Sub RotateFromTheMenuFollowsThePointerUntilTheMouseIsReleased()
         Dim Art As SuperArtText = AddByDragging(MainEditor.Button5, New Rectangle(300, 600, 200, 60))
-        Mouse(Art, "Down", 5, 5, MouseButtons.Right)
-        Assert.True(MainEditor.Menu_RightClick.Items.Cast(Of ToolStripItem).Any(Function(i) i.Text = "Rotate"))
-        MainEditor.Menu_RightClick.Close()
-        Dim Start As Point = Cursor.Position
-        ' As after a drag that the object's own MouseUp ended; Timer2 would end the loop at once
-        ' while the left button is up.
-        DestroyMouseEvent = False
-        MainEditor.Timer2.Stop()
-        Try
-            WhileRunning(Sub() Run(MainEditor, "Menu_RightClick_ItemClicked", MainEditor.Menu_RightClick, New ToolStripItemClickedEventArgs(New ToolStripMenuItem("Rotate"))),
-                         Sub() Cursor.Position = New Point(Start.X + 45, Start.Y),
-                         Sub() Mouse(Art, "Up", 5, 5))
-        Finally
-            MainEditor.Timer2.Start()
-        End Try
+        FromTheMenu(Art, "Rotate", 45, 0)
         Assert.Equal(CShort(45), Art.Rotation)
     End Sub
 End Class
