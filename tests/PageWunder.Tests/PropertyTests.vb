@@ -112,12 +112,16 @@ Public Class PropertyTests
     End Sub
 
     <Fact>
-    Public Sub AColourSettingIsMadeTransparentAndThenTakesThePalettesColour()
+    Public Sub AColourSettingIsMadeTransparentTakesThePalettesColourAndOneFromTheDialog()
         Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.Button5, New Rectangle(100, 600, 100, 40))
         Choose("Outline Color", "Set Transparent")
         Assert.Equal(Color.Transparent, Art.OutlineColor)
         Click(MainEditor.PictureBox1)
         Assert.Equal(MainEditor.PictureBox1.BackColor, Art.OutlineColor)
+        MainEditor.colors.Color = Color.Teal
+        WhileRunning(Sub() Choose("Fore Color", "Select Color"),
+                     Sub() AllControls(WaitForForm(Function(f) f.GetType().Name = "DialogForm")).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+        Assert.Equal(Color.Teal.ToArgb(), Art.ForeColor.ToArgb())
     End Sub
 
     <Fact>
