@@ -31,6 +31,11 @@ Public Class EntryBox
             Target.Text = TextBox1.Text
         End If
         Target.Refresh()
+        ' The text box and the settings of the selection show the new text too.
+        If Target Is MyControl Then
+            MainEditor.ControlText.Text = TextBox1.Text
+            MainEditor.PopulateProperties()
+        End If
         updateblits1 = True
         Close()
     End Sub

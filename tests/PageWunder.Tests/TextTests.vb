@@ -33,6 +33,7 @@ Public Class TextTests
         Assert.Equal("Typed", Box.Text)
         ChangeByDoubleClick(Box, "Entered")
         Assert.Equal("Entered", Box.Text)
+        Assert.Equal("Entered", MainEditor.ControlText.Text)
     End Sub
 
     <Fact>
