@@ -26,21 +26,6 @@ Public Class DialogTests
         Registry.LocalMachine.DeleteSubKeyTree("software\Contoso Labs", False)
     End Sub
 
-    ''' <summary>The text of a message box that the program shows.</summary>
-    Private Shared Function MessageOf(ByVal Shown As Form) As String
-        Return String.Join(" ", Shown.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-                                Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(Shown))))
-    End Function
-
-    ''' <summary>A step that closes the message box that the program waits on, after noting its text.</summary>
-    Private Shared Function Reply(ByVal Result As DialogResult, ByVal Seen As List(Of String)) As Action
-        Return Sub()
-                   Dim Shown As Form = WaitForForm(Function(f) f.GetType().Name = "MessageBoxForm")
-                   Seen.Add(MessageOf(Shown))
-                   Shown.DialogResult = Result
-               End Sub
-    End Function
-
     Private Shared Function Press(Of T As Form)(ByVal Which As Func(Of T, Button)) As Action
         Return Sub() Which(CType(WaitForForm(Function(f) TypeOf f Is T), T)).PerformClick()
     End Function

@@ -112,8 +112,8 @@ Public Class DocumentTests
         Dim File As String = IO.Path.Combine(IO.Path.GetTempPath(), "pagewunder-broken.apm")
         IO.File.WriteAllText(File, "this is not a page")
         Dim Seen As New List(Of String)
-        WhileRunning(Sub() MainEditor.OpenTheFile(File, Nothing, EventArgs.Empty), Answer(DialogResult.OK, Seen))
-        Assert.StartsWith("Load Error", Seen.Single())
+        WhileRunning(Sub() MainEditor.OpenTheFile(File, Nothing, EventArgs.Empty), Reply(DialogResult.OK, Seen))
+        Assert.Contains("Unable To Load Document", Seen.Single())
         Assert.True(MainEditor.Visible)
         CloseDocument()
     End Sub

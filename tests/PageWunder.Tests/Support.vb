@@ -101,16 +101,17 @@ Public Module UI
         Return Found
     End Function
 
-    ''' <summary>The dialog that the program waits on, the newest open form.</summary>
-    Public Function Dialog() As Form
-        Return Application.OpenForms(Application.OpenForms.Count - 1)
+    ''' <summary>The text of a message box that the program shows.</summary>
+    Public Function MessageOf(ByVal Shown As Form) As String
+        Return String.Join(" ", Shown.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).
+                                Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(Shown))))
     End Function
 
-    ''' <summary>A step that closes the program's dialog with the given answer, after noting its text.</summary>
-    Public Function Answer(ByVal Result As DialogResult, Optional ByVal Seen As List(Of String) = Nothing) As Action
+    ''' <summary>A step that closes the message box that the program waits on, after noting its text.</summary>
+    Public Function Reply(ByVal Result As DialogResult, ByVal Seen As List(Of String)) As Action
         Return Sub()
-                   Dim Shown As Form = Dialog()
-                   If Seen IsNot Nothing Then Seen.Add(Shown.Text & " " & String.Join(" ", Shown.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                   Dim Shown As Form = WaitForForm(Function(f) f.GetType().Name = "MessageBoxForm")
+                   Seen.Add(MessageOf(Shown))
                    Shown.DialogResult = Result
                End Sub
     End Function
