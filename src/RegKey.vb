@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Activation: the key is checked with the licence server (My.Settings.LicenseServer) through
 ''' GetURL. Only an answer of "ACCEPTED" stores the key as "ACT"; a refusal, no answer or an empty
-''' key is told to the user and stores nothing.
+''' key is told to the user and stores nothing. The dialog answers OK only for an accepted key.
 ''' </summary>
 Public Class RegKey
     Inherits System.Windows.Forms.Form
@@ -33,7 +33,7 @@ Public Class RegKey
         If Answer IsNot Nothing AndAlso Answer.Trim() = "ACCEPTED" Then
             SetSetting("ACT", Key)
             MsgBox("Page Wunder is activated. Thank you.", MsgBoxStyle.Information, "Registration")
-            Close()
+            DialogResult = DialogResult.OK
         Else
             MsgBox("The registration key could not be activated.", MsgBoxStyle.Critical, "Registration")
         End If

@@ -69,7 +69,7 @@ Public Class Splash
 
                 If d = Windows.Forms.DialogResult.Yes Then
                     Dim r As New RegKey
-                    RegKey.ShowDialog()
+                    If RegKey.ShowDialog() <> Windows.Forms.DialogResult.OK Then End
                 Else
                     End
                 End If

@@ -49,8 +49,10 @@ Public Class DialogTests
             Assert.Contains("This is day 1 of Your 30 day trial period", Seen(0))
             Assert.Contains("Do you have a registration key", Seen(1))
             Seen.Clear()
-            Start(Reply(DialogResult.OK, Seen), Reply(DialogResult.No, Seen))
-            Assert.Contains("This is day 1", Seen(0))
+            ' During the trial, Cancel in the key dialog goes on to the editor.
+            SetSetting("InstDate", Date.Today.AddDays(-3))
+            Start(Reply(DialogResult.OK, Seen), Reply(DialogResult.Yes, Seen), Press(Of RegKey)(Function(f) f.CloseButton))
+            Assert.Contains("This is day 4", Seen(0))
             Assert.Equal(2, Seen.Count)
         Finally
             SetSetting("Theme", "Black")
@@ -76,18 +78,6 @@ Public Class DialogTests
         WhileRunning(Sub() Dialog.ShowDialog(), Press(Of RegKey)(Function(f) f.ActivateButton), Reply(DialogResult.OK, Seen), Press(Of RegKey)(Function(f) f.CloseButton))
         Assert.Contains("could not be activated", Seen.Single())
         Assert.Null(GetSetting("ACT"))
-    End Sub
-
-    <Fact>
-    Public Sub AfterThirtyDaysTheTrialIsOverAndTheSiteIsOffered()
-        ForgetTheInstall()
-        SetSetting("LA", "Agreed")
-        SetSetting("InstDate", Date.Today.AddDays(-31))
-        Dim Seen As New List(Of String)
-        Start(Reply(DialogResult.Yes, Seen), Reply(DialogResult.Yes, Seen), Press(Of RegKey)(Function(f) f.CloseButton))
-        Assert.Contains("Your 30 day trial is over", Seen(0))
-        Pump(500)
-        Assert.Contains("http://www.site-builder.example", IO.File.ReadAllText(BrowserLog))
     End Sub
 
     ''' <summary>
@@ -118,14 +108,30 @@ Public Class DialogTests
         End Using
     End Sub
 
+    Private Shared ReadOnly TrialOver As String = Setting("LA", "Agreed") & Setting("Theme", "Black") & Setting("InstDate", CStr(Date.Today.AddDays(-31)))
+
     <Fact>
-    Public Sub NoKeyAfterTheTrialEndsTheProgram()
-        Using Program As Process = StartProgram(Setting("LA", "Agreed") & Setting("Theme", "Black") & Setting("InstDate", CStr(Date.Today.AddDays(-31))))
+    Public Sub AfterTheTrialAKeyThatIsRefusedThenCancelEndsTheProgram()
+        Using Program As Process = StartProgram(TrialOver)
             Xdo("search --sync --name ""Trial Period Expired"" windowfocus --sync key Return")
-            Xdo("search --sync --name ""Go Retail!"" windowfocus --sync key Tab space")
+            Xdo("search --sync --name ""Go Retail!"" windowfocus --sync key Return")
+            Xdo("search --sync --name ""Enter Registration Key"" windowfocus --sync type ABCD-1234")
+            Xdo("search --sync --name ""Enter Registration Key"" windowfocus --sync key Return")
+            Xdo("search --sync --name ""^Registration$"" windowfocus --sync key Return")
+            Assert.False(Program.HasExited)
+            Xdo("search --sync --name ""Enter Registration Key"" windowfocus --sync key Escape")
             Assert.True(Program.WaitForExit(15000))
         End Using
         Assert.Contains("http://www.site-builder.example", IO.File.ReadAllText(BrowserLog))
+    End Sub
+
+    <Fact>
+    Public Sub NoKeyAfterTheTrialEndsTheProgram()
+        Using Program As Process = StartProgram(TrialOver)
+            Xdo("search --sync --name ""Trial Period Expired"" windowfocus --sync key Tab space")
+            Xdo("search --sync --name ""Go Retail!"" windowfocus --sync key Tab space")
+            Assert.True(Program.WaitForExit(15000))
+        End Using
     End Sub
 
     <Fact>
