@@ -105,8 +105,9 @@ Partial Public Class Editor
         If e.ClickedItem.Text = "Flip Vertically" Then
 
             ' Rotating 180 degrees and then flipping on X gives the same result as a flip on Y,
-            ' which is a vertical mirror. The image is changed in place and the properties panel
-            ' is not refreshed.
+            ' which is a vertical mirror. The image is flipped as a copy (Mono's libgdiplus does not
+            ' flip in place an image that was drawn) and the properties panel is not refreshed.
+            MyControl.Image = MyControl.Image.Clone()
             MyControl.Image.RotateFlip(RotateFlipType.Rotate180FlipX)
         End If
 
@@ -114,6 +115,7 @@ Partial Public Class Editor
 
         If e.ClickedItem.Text = "Flip Horizontally" Then
 
+            MyControl.Image = MyControl.Image.Clone()
             MyControl.Image.RotateFlip(RotateFlipType.RotateNoneFlipX)
         End If
 

@@ -63,7 +63,8 @@ Public Class SuperArtText
 
 
     ''' <summary>
-    ''' Rotates the text by dragging horizontally. The loop ends on MouseUp or DestroyMouseEvent.
+    ''' Rotates the text as the pointer moves horizontally. The loop ends on the next click (the left
+    ''' button pressed) or DestroyMouseEvent.
     ''' RotationChanged is set afterwards, and no history entry is written here.
     ''' </summary>
     Public Sub DoRotate()
@@ -84,9 +85,10 @@ Public Class SuperArtText
         OriginalHeight = Height
 
         Image = Nothing
-        ' This loop is modal. It runs until MouseUp clears MoveItem or DestroyMouseEvent is
-        ' raised, and both can only happen while DoEvents is pumping messages.
-        While MoveItem = True
+        ' This loop is modal. It runs until the left button is pressed, or DestroyMouseEvent is
+        ' raised while DoEvents is pumping messages.
+        DestroyMouseEvent = False
+        While GetAsyncKeyState(1) = 0
             Application.DoEvents()
             If DestroyMouseEvent = True Then
                 DestroyMouseEvent = False

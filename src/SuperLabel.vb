@@ -70,7 +70,7 @@ Public Class SuperLabel
    
     ''' <summary>
     ''' Sizes the box by the pointer, as SuperArtText.DoRotate rotates: the width and height follow the
-    ''' pointer's travel until MouseUp clears MoveItem or DestroyMouseEvent is raised.
+    ''' pointer's travel until the next click or DestroyMouseEvent is raised.
     ''' </summary>
     Public Sub DoSize()
         ItemName = Name
@@ -79,7 +79,8 @@ Public Class SuperLabel
         Dim MoveStartY As Integer = Cursor.Position.Y
         Dim OriginalWidth As Integer = Width
         Dim OriginalHeight As Integer = Height
-        While MoveItem = True
+        DestroyMouseEvent = False
+        While GetAsyncKeyState(1) = 0
             Application.DoEvents()
             If DestroyMouseEvent = True Then
                 DestroyMouseEvent = False
@@ -180,6 +181,13 @@ Public Class SuperLabel
         Else 'If control key is not down
             If e.Button = MouseButtons.Right Then
                 MyControl = Me
+                ' Selected as the art text's right-click selects it, so that Copy and Cut act on it.
+                ItemAlreadySelected = False
+                For Each o In SelectedObjects
+                    If o.name = Me.Name Then ItemAlreadySelected = True
+                Next
+                If ItemAlreadySelected = False Then SelectedObjects.Add(Me)
+                DrawSelector = True
                 Me.ItsContextMenu.Items.Clear()
                 Me.ItsContextMenu.Items.Add("Copy")
                 Me.ItsContextMenu.Items.Add("Cut")

@@ -249,6 +249,7 @@ Public Class SuperPictureBox
 
                 Selected = True
                 DrawSelector = True
+                MyControl = Me
                 ItsContextMenu.Items.Clear()
                 ItsContextMenu.Items.Add("Copy")
                 ItsContextMenu.Items.Add("Cut")

@@ -1,6 +1,10 @@
 <Collection("Editor")>
 Public Class ClipboardTests
-    Private ReadOnly Doc As SuperDocument = Docs(CurrentDoc)
+    Private ReadOnly Property Doc As SuperDocument
+        Get
+            Return Docs(CurrentDoc)
+        End Get
+    End Property
 
     Private Sub Menu(ByVal Choice As String)
         Run(MainEditor, "Menu_RightClick_ItemClicked", MainEditor.Menu_RightClick, New ToolStripItemClickedEventArgs(New ToolStripMenuItem(Choice)))
@@ -38,5 +42,18 @@ Public Class ClipboardTests
         Dim Pasted As Control = Item(Box.Name)
         Assert.Equal(New Point(500, 820), Pasted.Location)
         Assert.True(MainEditor.ObjectList.Items.Contains(Box.Name))
+    End Sub
+
+    <Fact>
+    Public Sub CopyFromTheMenuOfABoxThatWasNotSelectedCopiesThatBox()
+        OnANewPage(Sub(Page)
+                       Dim First As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(50, 50, 150, 40))
+                       First.Text = "Alpha note"
+                       Dim Second As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(50, 150, 150, 40))
+                       Second.Text = "Beta note"
+                       TextTests.FromTheMenu(First, "Copy")
+                       PasteAt(300, 300)
+                       Assert.Contains(Page.Controls.OfType(Of SuperLabel)(), Function(c) c IsNot First And c.Text = "Alpha note")
+                   End Sub)
     End Sub
 End Class

@@ -1,16 +1,5 @@
 <Collection("Editor")>
 Public Class DocumentTests
-    Private Shared Function NewDocument() As SuperDocument
-        Click(MainEditor.NewDocument)
-        Pump(100)
-        Return Docs(CurrentDoc)
-    End Function
-
-    Private Shared Sub CloseDocument()
-        Click(MainEditor.CloseDocumentButton)
-        Pump(100)
-    End Sub
-
     Private Shared Function Tab(ByVal Text As String) As ExtremeButton
         Return OpenFilesList.AvailButtons.Cast(Of ExtremeButton).Single(Function(b) b.Text = Text)
     End Function

@@ -130,6 +130,29 @@ Public Module UI
         Loop
     End Sub
 
+    Public Function NewDocument() As SuperDocument
+        Click(MainEditor.NewDocument)
+        Pump(100)
+        Return Docs(CurrentDoc)
+    End Function
+
+    Public Sub CloseDocument()
+        Click(MainEditor.CloseDocumentButton)
+        Pump(100)
+    End Sub
+
+    ''' <summary>
+    ''' Runs a test on a new page of its own, closed afterwards, so that what the pointer points at
+    ''' on the screen is the test's own objects.
+    ''' </summary>
+    Public Sub OnANewPage(ByVal Test As Action(Of SuperDocument))
+        Try
+            Test(NewDocument())
+        Finally
+            CloseDocument()
+        End Try
+    End Sub
+
     ''' <summary>The object of the current page, or line, with the given name.</summary>
     Public Function Item(ByVal Name As String) As Object
         For Each c As Control In Docs(CurrentDoc).Controls

@@ -75,38 +75,32 @@ Public Class TextTests
     End Sub
 
     ''' <summary>
-    ''' Right-clicks the object, checks that its menu offers the choice, takes it, moves the pointer
-    ''' and releases the mouse on the object.
+    ''' Right-clicks the object and takes the choice from its menu, then moves the pointer and
+    ''' clicks, as a user does on the X display while the program runs.
     ''' </summary>
-    Private Sub FromTheMenu(ByVal Target As Control, ByVal Choice As String, ByVal DX As Integer, ByVal DY As Integer)
-        Mouse(Target, "Down", 5, 5, MouseButtons.Right)
-        Assert.True(MainEditor.Menu_RightClick.Items.Cast(Of ToolStripItem).Any(Function(i) i.Text = Choice))
-        MainEditor.Menu_RightClick.Close()
-        Dim Start As Point = Cursor.Position
-        ' As after a drag that the object's own MouseUp ended; Timer2 would end the loop at once
-        ' while the left button is up.
-        DestroyMouseEvent = False
-        MainEditor.Timer2.Stop()
-        Try
-            WhileRunning(Sub() Run(MainEditor, "Menu_RightClick_ItemClicked", MainEditor.Menu_RightClick, New ToolStripItemClickedEventArgs(New ToolStripMenuItem(Choice))),
-                         Sub() Cursor.Position = New Point(Start.X + DX, Start.Y + DY),
-                         Sub() Mouse(Target, "Up", 5, 5))
-        Finally
-            MainEditor.Timer2.Start()
-        End Try
+    Public Shared Sub FromTheMenu(ByVal Target As Control, ByVal Choice As String, Optional ByVal DX As Integer = 0, Optional ByVal DY As Integer = 0)
+        Xdo("mousemove " & At(Target, Target.Width \ 2, Target.Height \ 2) & " click 3")
+        Dim Chosen As ToolStripItem = MainEditor.Menu_RightClick.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = Choice)
+        Xdo("mousemove " & At(MainEditor.Menu_RightClick, Chosen.Bounds.X + 20, Chosen.Bounds.Y + Chosen.Height \ 2) & " click 1 sleep 0.3" &
+            If(DX = 0 And DY = 0, "", " mousemove_relative " & DX & " " & DY & " sleep 0.3 mousedown 1 sleep 0.15 mouseup 1"))
+        ParkPointer()
     End Sub
 
     <Fact>
-    Public Sub SizeFromTheMenuFollowsThePointerUntilTheMouseIsReleased()
-        Dim Box As SuperLabel = AddByDragging(MainEditor.Button1, New Rectangle(50, 600, 100, 40))
-        FromTheMenu(Box, "Size", 30, 20)
-        Assert.Equal(New Size(130, 60), Box.Size)
+    Public Sub SizeFromTheMenuFollowsThePointerUntilTheNextClick()
+        OnANewPage(Sub(Page)
+                       Dim Box As SuperLabel = AddByDragging(MainEditor.Button1, New Rectangle(50, 50, 200, 40))
+                       FromTheMenu(Box, "Size", 60, 30)
+                       Assert.Equal(New Size(260, 70), Box.Size)
+                   End Sub)
     End Sub
 
     <Fact>
-    Public Sub RotateFromTheMenuFollowsThePointerUntilTheMouseIsReleased()
-        Dim Art As SuperArtText = AddByDragging(MainEditor.Button5, New Rectangle(300, 600, 200, 60))
-        FromTheMenu(Art, "Rotate", 45, 0)
-        Assert.Equal(CShort(45), Art.Rotation)
+    Public Sub RotateFromTheMenuFollowsThePointerUntilTheNextClick()
+        OnANewPage(Sub(Page)
+                       Dim Art As SuperArtText = AddByDragging(MainEditor.Button5, New Rectangle(50, 50, 200, 60))
+                       FromTheMenu(Art, "Rotate", 45, 0)
+                       Assert.Equal(CShort(45), Art.Rotation)
+                   End Sub)
     End Sub
 End Class
