@@ -33,8 +33,17 @@ Partial Public Class Editor
                                     ' The object list holds names, so an item is matched by the
                                     ' control's name.
                                     Objectlist.Items.Remove(ctrl.name)
-                                    parentctrl = ctrl.parent
-                                    parentctrl.controls.remove(ctrl)
+                                    ' A line is no control: it leaves the page as its own Delete
+                                    ' key removes it (SuperLineShape_KeyDown).
+                                    If ctrl.type = "SuperLineShape" Then
+                                        For X As Integer = 1 To Docs(CurrentDoc).LineShapeCollection.Count
+                                            If Docs(CurrentDoc).LineShapeCollection(X) Is ctrl Then Docs(CurrentDoc).LineShapeCollection.Remove(X) : Exit For
+                                        Next
+                                        ctrl.Dispose()
+                                    Else
+                                        parentctrl = ctrl.parent
+                                        parentctrl.controls.remove(ctrl)
+                                    End If
 
 
                                 Catch ex As Exception

@@ -29,14 +29,13 @@ Partial Public Class Editor
 
     End Sub
     ''' <summary>
-    ''' Takes the colour under the mouse from the palette's background image. Click coordinates are
-    ''' used directly as bitmap pixels, so the image must be drawn unscaled from the top-left
-    ''' corner. GetPixel throws if the click falls outside the bitmap.
+    ''' Takes the colour under the mouse from the palette's background image, which is tiled over
+    ''' the panel: the pixel is the click point modulo the image's size.
     ''' </summary>
     Private Sub ExtenedColorPalete_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ExtenedColorPalete.MouseClick
         Dim Bm As Bitmap = ExtenedColorPalete.BackgroundImage
 
-        SelectedColor.BackColor = Bm.GetPixel(e.X, e.Y)
+        SelectedColor.BackColor = Bm.GetPixel(e.X Mod Bm.Width, e.Y Mod Bm.Height)
         ' Unlike the swatch handlers, this also updates CurrentColor.
         CurrentColor = SelectedColor.BackColor
         ' A failure in SetColor is swallowed so the redraw and the object-list refresh below still
@@ -428,7 +427,7 @@ Partial Public Class Editor
         If cancel = False Then
             cancel = True
             AddaControl = False
-            DrawRect = False
+            DrawLine = False
             DisableControls(False)
         Else
 
@@ -464,7 +463,7 @@ Partial Public Class Editor
 
                 ' Raising cancel ends the draw here; no line is created.
                 If cancel = True Then
-                    Exit Sub
+                    Exit Do
                 End If
 
             Loop
@@ -472,6 +471,7 @@ Partial Public Class Editor
                 Docs(CurrentDoc).BackgroundImage = background
                 updateblits1 = True
             End If
+            If cancel = True Then Exit Sub
             Dim x As New SuperLineShape
             With x
 

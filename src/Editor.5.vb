@@ -163,6 +163,7 @@ Partial Public Class Editor
             Next
         Catch ex As Exception
         End Try
+        UpdateOriginals()
     End Sub
     Public Sub centercontrols()
         Try
@@ -180,5 +181,6 @@ Partial Public Class Editor
             Next
         Catch ex As Exception
         End Try
+        UpdateOriginals()
     End Sub
 End Class

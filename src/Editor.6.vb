@@ -62,6 +62,7 @@ Sub SetColorScheme(ByVal Mode As String)
         PropertyList.ColumnHeadersDefaultCellStyle.BackColor = Color.Black
         PropertyList.Columns.Item("Setting").DefaultCellStyle.BackColor = Color.Black
         PropertyList.Columns.Item("Value").DefaultCellStyle.BackColor = Color.Black
+        PropertyList.DefaultCellStyle.ForeColor = Color.White
         ObjectList.ForeColor = Color.Lime
         ObjectList.BackColor = Color.Black
 
@@ -150,6 +151,7 @@ Sub SetColorScheme(ByVal Mode As String)
         PropertyList.ColumnHeadersDefaultCellStyle.ForeColor = Color.Blue
         PropertyList.Columns.Item("Setting").DefaultCellStyle.BackColor = Color.White
         PropertyList.Columns.Item("Value").DefaultCellStyle.BackColor = Color.White
+        PropertyList.DefaultCellStyle.ForeColor = Color.Blue
         ObjectList.ForeColor = Color.Blue
         ObjectList.BackColor = Color.White
 

@@ -89,6 +89,7 @@ Partial Public Class Editor
         ObjectList.SelectedItem = ItemToAdd.name
         Objectlist_SelectedIndexChanged(sender, e)
         MyControl.drawselector = True
+        UpdateOriginals()
         AddZorder(ItemToAdd.Name)
         DisableControls(False)
         ' Returns the toggle to idle so the next click starts a fresh draw instead of cancelling.

@@ -199,7 +199,9 @@ Partial Public Class Editor
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
-        If updateblits1 = True Then
+        ' The page is redrawn once no menu is open: under a window manager each move or resize of
+        ' the off-screen form closes the application's open menus.
+        If updateblits1 = True And Not {Menu_RightClick, Menu_Boolean, Menu_Color, Menu_Font, Menu_Load, Menu_PictureMode}.Any(Function(m) m.Visible) Then
             If UpdatingTransperancy = False Then
                 UpdateTransperancy()
             End If

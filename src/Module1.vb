@@ -15,11 +15,9 @@ Module Module1
 
         Public Name As String
         ''' <summary>
-        ''' Font_Size is written from Font.Size, a Single, and storing it here rounds to a whole
-        ''' number with halves going to the even neighbour. For example, "10.5" loads as 10 and
-        ''' "11.5" as 12.
+        ''' Font_Size is written from Font.Size, a Single, and is kept as it was saved, 8.25 as 8.25.
         ''' </summary>
-        Public Size As Short
+        Public Size As Single
         Public Bold As Boolean
         Public Italic As Boolean
         Public Underline As Boolean

@@ -390,6 +390,10 @@ Public Class SuperLabel
                         RulerTop = Me.Top
                         RulerLeft = Me.Left
                     End While
+                    ' Recorded as the art text records its move, so that Undo Move and Redo Move
+                    ' replay it.
+                    Docs(CurrentDoc).History.Index = 20
+                    Docs(CurrentDoc).History.Add(Name, "Move", OriginalLeft1 & ":" & OriginalTop1, Left & ":" & Top)
                     OriginalLeft1 = Me.Left
                     OriginalTop1 = Me.Top
                 End If

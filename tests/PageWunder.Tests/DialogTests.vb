@@ -2,6 +2,7 @@ Imports Microsoft.Win32
 
 <Collection("Editor")>
 Public Class DialogTests
+    Implements IDisposable
     Private Shared ReadOnly Stubs As String = FindStubs()
     Private Shared ReadOnly BrowserLog As String = IO.Path.Combine(IO.Path.GetTempPath(), "pagewunder-iexplore.log")
 
@@ -83,7 +84,17 @@ Public Class DialogTests
     ''' <summary>
     ''' Starts the program as a user does, with a registry of its own holding the given settings.
     ''' </summary>
-    Private Shared Function StartProgram(ByVal Settings As String) As Process
+    Private ReadOnly Started As New List(Of Process)
+
+    ''' <summary>A program that a failed test left running would take the next tests' pointer.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each Program As Process In Started
+            If Not Program.HasExited Then Program.Kill()
+            Program.Dispose()
+        Next
+    End Sub
+
+    Private Function StartProgram(ByVal Settings As String) As Process
         Dim Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "pagewunder-child-registry")
         If IO.Directory.Exists(Folder) Then IO.Directory.Delete(Folder, True)
         Dim Key As String = IO.Path.Combine(Folder, "LocalMachine/software/contoso labs/page wunder")
@@ -93,7 +104,8 @@ Public Class DialogTests
         Info.EnvironmentVariables("MONO_REGISTRY_PATH") = Folder
         Info.EnvironmentVariables("PATH") = Environment.GetEnvironmentVariable("PATH")
         Info.EnvironmentVariables("IEXPLORE_LOG") = BrowserLog
-        Return Process.Start(Info)
+        Started.Add(Process.Start(Info))
+        Return Started.Last()
     End Function
 
     Private Shared Function Setting(ByVal Name As String, ByVal Value As String) As String
@@ -102,36 +114,33 @@ Public Class DialogTests
 
     <Fact>
     Public Sub DeclineEndsTheProgram()
-        Using Program As Process = StartProgram("")
-            Xdo("search --sync --name ""Page Wunder Licence Agreement"" mousemove --window %1 430 282 click 1")
-            Assert.True(Program.WaitForExit(15000))
-        End Using
+        Dim Program As Process = StartProgram("")
+        Xdo("search --sync --onlyvisible --name ""Page Wunder Licence Agreement"" mousemove --window %1 430 282 click 1")
+        Assert.True(Program.WaitForExit(15000))
     End Sub
 
     Private Shared ReadOnly TrialOver As String = Setting("LA", "Agreed") & Setting("Theme", "Black") & Setting("InstDate", CStr(Date.Today.AddDays(-31)))
 
     <Fact>
     Public Sub AfterTheTrialAKeyThatIsRefusedThenCancelEndsTheProgram()
-        Using Program As Process = StartProgram(TrialOver)
-            Xdo("search --sync --name ""Trial Period Expired"" windowfocus --sync key Return")
-            Xdo("search --sync --name ""Go Retail!"" windowfocus --sync key Return")
-            Xdo("search --sync --name ""Enter Registration Key"" windowfocus --sync type ABCD-1234")
-            Xdo("search --sync --name ""Enter Registration Key"" windowfocus --sync key Return")
-            Xdo("search --sync --name ""^Registration$"" windowfocus --sync key Return")
-            Assert.False(Program.HasExited)
-            Xdo("search --sync --name ""Enter Registration Key"" windowfocus --sync key Escape")
-            Assert.True(Program.WaitForExit(15000))
-        End Using
+        Dim Program As Process = StartProgram(TrialOver)
+        Xdo("search --sync --onlyvisible --name ""Trial Period Expired"" windowfocus --sync key Return")
+        Xdo("search --sync --onlyvisible --name ""Go Retail!"" windowfocus --sync key Return")
+        Xdo("search --sync --onlyvisible --name ""Enter Registration Key"" windowfocus --sync type ABCD-1234")
+        Xdo("search --sync --onlyvisible --name ""Enter Registration Key"" windowfocus --sync key Return")
+        Xdo("search --sync --onlyvisible --name ""^Registration$"" windowfocus --sync key Return")
+        Assert.False(Program.HasExited)
+        Xdo("search --sync --onlyvisible --name ""Enter Registration Key"" windowfocus --sync key Escape")
+        Assert.True(Program.WaitForExit(15000))
         Assert.Contains("http://www.site-builder.example", IO.File.ReadAllText(BrowserLog))
     End Sub
 
     <Fact>
     Public Sub NoKeyAfterTheTrialEndsTheProgram()
-        Using Program As Process = StartProgram(TrialOver)
-            Xdo("search --sync --name ""Trial Period Expired"" windowfocus --sync key Tab space")
-            Xdo("search --sync --name ""Go Retail!"" windowfocus --sync key Tab space")
-            Assert.True(Program.WaitForExit(15000))
-        End Using
+        Dim Program As Process = StartProgram(TrialOver)
+        Xdo("search --sync --onlyvisible --name ""Trial Period Expired"" windowfocus --sync key Tab space")
+        Xdo("search --sync --onlyvisible --name ""Go Retail!"" windowfocus --sync key Tab space")
+        Assert.True(Program.WaitForExit(15000))
     End Sub
 
     <Fact>

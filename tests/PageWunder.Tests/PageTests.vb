@@ -2,7 +2,8 @@
 Public Class PageTests
     Private ReadOnly Doc As SuperDocument = Docs(CurrentDoc)
 
-    Private Function DrawLine(ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As SuperLineShape
+    Public Shared Function DrawLine(ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As SuperLineShape
+        Dim Doc As SuperDocument = Docs(CurrentDoc)
         ParkPointer()
         WhileRunning(Sub() Click(MainEditor.Button6),
                      Sub() Mouse(Doc, "Down", X1, Y1),
@@ -38,11 +39,19 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub ASecondClickOnDrawLineCancelsIt()
-        Dim Count As Integer = Doc.LineShapeCollection.Count
-        WhileRunning(Sub() Click(MainEditor.Button6), Sub() Click(MainEditor.Button6))
-        Assert.Equal(Count, Doc.LineShapeCollection.Count)
-        Assert.True(cancel)
+    Public Sub ASecondClickOnDrawLineCancelsItAndLeavesThePageAsItWas()
+        OnANewPage(Sub(Page)
+                       Dim Background As Image = Image.FromFile(PictureFile(Color.Green))
+                       Page.BackgroundImage = Background
+                       WhileRunning(Sub() Click(MainEditor.Button6), Sub() Click(MainEditor.Button6))
+                       Assert.True(cancel)
+                       Assert.Same(Background, Page.BackgroundImage)
+                       Xdo("mousemove " & At(Page, 100, 100) & " mousedown 1 sleep 0.2 mousemove " & At(Page, 150, 125) &
+                           " sleep 0.2 mousemove " & At(Page, 200, 150) & " sleep 0.2 mouseup 1")
+                       ParkPointer()
+                       Assert.Equal(0, Page.LineShapeCollection.Count)
+                       Assert.Equal(Color.Green.ToArgb(), PixelAt(Page, 150, 125).ToArgb())
+                   End Sub)
     End Sub
 
     <Fact>

@@ -125,6 +125,15 @@ Public Class PropertyTests
     End Sub
 
     <Fact>
+    Public Sub AClickAnywhereOnTheExtendedPaletteTakesTheColourShownThere()
+        Dim Palette As Panel = MainEditor.ExtenedColorPalete
+        ' In the bottom strip, below the palette picture that is tiled over the panel.
+        Dim Corner As New Point(100, Palette.Height - 2)
+        Mouse(Palette, "Click", Corner.X, Corner.Y)
+        Assert.Equal(PixelAt(Palette, Corner.X, Corner.Y).ToArgb(), MainEditor.SelectedColor.BackColor.ToArgb())
+    End Sub
+
+    <Fact>
     Public Sub FontsShadowsAndDashStylesArePickedFromTheirMenus()
         Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.Button5, New Rectangle(100, 700, 100, 40))
         Dim Family As String = MainEditor.Menu_Font.Items(1).Text

@@ -14,10 +14,12 @@ Public Class StartTests
         Try
             Click(MainEditor.PictureBox2)
             Assert.Equal(Color.White, MainEditor.BackColor)
+            Assert.Equal(Color.Blue, MainEditor.PropertyList.DefaultCellStyle.ForeColor)
             Assert.Equal("White", GetSetting("Theme"))
             Assert.NotNull(MainEditor.Command_Save.Image)
             Click(MainEditor.PictureBox2)
             Assert.Equal(Color.Black, MainEditor.BackColor)
+            Assert.Equal(Color.White, MainEditor.PropertyList.DefaultCellStyle.ForeColor)
             Assert.Equal("Black", GetSetting("Theme"))
         Finally
             Run(MainEditor, "SetColorScheme", "Black")

@@ -177,14 +177,34 @@ Public Module Screen
         End Using
     End Function
 
-    ''' <summary>Acts on the X display as a user does, with xdotool, while the program runs.</summary>
+    ''' <summary>
+    ''' Acts on the X display as a user does, with xdotool, while the program runs in a message loop
+    ''' of Application.Run, as the program's own (under Mono only that loop raises PreviewKeyDown).
+    ''' </summary>
     Public Sub Xdo(ByVal Arguments As String)
         Dim Tool As Process = Process.Start(New ProcessStartInfo("timeout", "20 xdotool " & Arguments) With {.UseShellExecute = False})
-        Do Until Tool.HasExited
-            Application.DoEvents()
-            Threading.Thread.Sleep(5)
-        Loop
+        Dim MessageLoop As New ApplicationContext
+        Dim Ticker As New Timer With {.Interval = 20}
+        ' Asked again on every tick, as a loop of the program's own may take the first request.
+        AddHandler Ticker.Tick, Sub()
+                                    If Tool.HasExited Then MessageLoop.ExitThread()
+                                End Sub
+        Ticker.Start()
+        Application.Run(MessageLoop)
+        Ticker.Dispose()
         Pump(200)
+    End Sub
+
+    ''' <summary>xdotool's words that give the editor's window the keyboard, as a user's click on it.</summary>
+    Public Function InTheEditor() As String
+        Return "windowfocus --sync " & MainEditor.Handle.ToInt64() & " "
+    End Function
+
+    ''' <summary>A drag with the real pointer from a point of a control, by DX and DY.</summary>
+    Public Sub DragBy(ByVal Target As Control, ByVal X As Integer, ByVal Y As Integer, ByVal DX As Integer, ByVal DY As Integer)
+        Xdo("mousemove " & At(Target, X, Y) & " sleep 0.2 mousedown 1 sleep 0.3 mousemove " & At(Target, X + DX \ 2, Y + DY \ 2) &
+            " sleep 0.3 mousemove " & At(Target, X + DX, Y + DY) & " sleep 0.3 mouseup 1 sleep 0.3 mousemove_relative 3 3")
+        ParkPointer()
     End Sub
 
     ''' <summary>xdotool's words for the screen position of a point of a control.</summary>

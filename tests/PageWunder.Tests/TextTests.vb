@@ -103,4 +103,29 @@ Public Class TextTests
                        Assert.Equal(CShort(45), Art.Rotation)
                    End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Under a window manager each resize of the off-screen form closes the open menus, so the page
+    ''' is redrawn only once the menu is closed.
+    ''' </summary>
+    <Fact>
+    Public Sub TheOffScreenFormIsNotResizedWhileAMenuIsOpen()
+        OnANewPage(Sub(Page)
+                       Dim Art As SuperArtText = AddByDragging(MainEditor.Button5, New Rectangle(50, 50, 150, 40))
+                       Pump(1500)
+                       Dim Resized As Integer = 0
+                       Dim Count As EventHandler = Sub() Resized += 1
+                       AddHandler Offs.Resize, Count
+                       Try
+                           Xdo("mousemove " & At(Art, 10, 8) & " click 3 sleep 0.8")
+                           Assert.True(MainEditor.Menu_RightClick.Visible)
+                           Assert.Equal(0, Resized)
+                           MainEditor.Menu_RightClick.Close()
+                           Pump(1500)
+                           Assert.NotEqual(0, Resized)
+                       Finally
+                           RemoveHandler Offs.Resize, Count
+                       End Try
+                   End Sub)
+    End Sub
 End Class

@@ -1,11 +1,5 @@
 <Collection("Editor")>
 Public Class UndoTests
-    Private Sub DragBy(ByVal Target As Control, ByVal X As Integer, ByVal Y As Integer, ByVal DX As Integer, ByVal DY As Integer)
-        Xdo("mousemove " & At(Target, X, Y) & " sleep 0.2 mousedown 1 sleep 0.3 mousemove " & At(Target, X + DX \ 2, Y + DY \ 2) &
-            " sleep 0.3 mousemove " & At(Target, X + DX, Y + DY) & " sleep 0.3 mouseup 1 sleep 0.3 mousemove_relative 3 3")
-        ParkPointer()
-    End Sub
-
     <Fact>
     Public Sub UndoAndRedoAMove()
         Dim Picture As SuperPictureBox = AddPicture(Color.Orange)
@@ -47,6 +41,35 @@ Public Class UndoTests
         Assert.Equal(New Point(230, 300), Picture.Location)
         Click(MainEditor.UndoMoves)
         Assert.Equal(New Point(200, 300), Picture.Location)
+    End Sub
+
+    <Fact>
+    Public Sub TextBoxMovesAreUndoneInReverseOrderAndRedone()
+        OnANewPage(Sub(Page)
+                       Dim First As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(50, 50, 120, 30))
+                       Dim Second As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(50, 200, 120, 30))
+                       DragBy(First, 30, 15, 60, 40)
+                       DragBy(Second, 30, 15, 60, 40)
+                       Assert.Equal(New Point(110, 90), First.Location)
+                       Assert.Equal(New Point(110, 240), Second.Location)
+                       Click(MainEditor.UndoMoves)
+                       Assert.Equal(New Point(50, 200), Second.Location)
+                       Click(MainEditor.UndoMoves)
+                       Assert.Equal(New Point(50, 50), First.Location)
+                       Click(MainEditor.RedoMoves)
+                       Assert.Equal(New Point(110, 90), First.Location)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UndoOfTheFirstMoveOfArtTextPutsItWhereItWasMade()
+        OnANewPage(Sub(Page)
+                       Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.Button5, New Rectangle(100, 80, 150, 40))
+                       DragBy(Art, 10, 8, 60, 40)
+                       Assert.Equal(New Point(160, 120), Art.Location)
+                       Click(MainEditor.UndoMoves)
+                       Assert.Equal(New Point(100, 80), Art.Location)
+                   End Sub)
     End Sub
 
     <Fact>
