@@ -108,6 +108,14 @@ Public Class DialogTests
         Return Started.Last()
     End Function
 
+    ''' <summary>
+    ''' Acts with xdotool on the program started apart, at a user's pace; this host takes no part.
+    ''' </summary>
+    Private Shared Sub Drive(ByVal Arguments As String)
+        Process.Start(New ProcessStartInfo("timeout", "20 xdotool " & Arguments) With {.UseShellExecute = False}).WaitForExit()
+        Threading.Thread.Sleep(300)
+    End Sub
+
     Private Shared Function Setting(ByVal Name As String, ByVal Value As String) As String
         Return "<value name=""" & Name & """ type=""string"">" & Value & "</value>"
     End Function
@@ -115,7 +123,7 @@ Public Class DialogTests
     <Fact>
     Public Sub DeclineEndsTheProgram()
         Dim Program As Process = StartProgram("")
-        Xdo("search --sync --onlyvisible --name ""Page Wunder Licence Agreement"" mousemove --window %1 430 282 click 1")
+        Drive("search --sync --onlyvisible --name ""Page Wunder Licence Agreement"" mousemove --window %1 430 282 click 1")
         Assert.True(Program.WaitForExit(15000))
     End Sub
 
@@ -124,13 +132,15 @@ Public Class DialogTests
     <Fact>
     Public Sub AfterTheTrialAKeyThatIsRefusedThenCancelEndsTheProgram()
         Dim Program As Process = StartProgram(TrialOver)
-        Xdo("search --sync --onlyvisible --name ""Trial Period Expired"" windowfocus --sync key Return")
-        Xdo("search --sync --onlyvisible --name ""Go Retail!"" windowfocus --sync key Return")
-        Xdo("search --sync --onlyvisible --name ""Enter Registration Key"" windowfocus --sync type ABCD-1234")
-        Xdo("search --sync --onlyvisible --name ""Enter Registration Key"" windowfocus --sync key Return")
-        Xdo("search --sync --onlyvisible --name ""^Registration$"" windowfocus --sync key Return")
+        Dim KeyDialog As String = "search --sync --onlyvisible --name ""Enter Registration Key"" "
+        Drive("search --sync --onlyvisible --name ""Trial Period Expired"" windowfocus --sync sleep 0.5 key Return")
+        Drive("search --sync --onlyvisible --name ""Go Retail!"" windowfocus --sync sleep 0.5 key Return")
+        Drive(KeyDialog & "windowfocus --sync type ABCD-1234")
+        Drive(KeyDialog & "mousemove --window %1 157 82 click 1")
+        Drive("search --sync --onlyvisible --name ""^Registration$"" mousemove --window %1 156 78 click 1")
         Assert.False(Program.HasExited)
-        Xdo("search --sync --onlyvisible --name ""Enter Registration Key"" windowfocus --sync key Escape")
+        Drive(KeyDialog & "mousemove --window %1 242 82 click 1")
+
         Assert.True(Program.WaitForExit(15000))
         Assert.Contains("http://www.site-builder.example", IO.File.ReadAllText(BrowserLog))
     End Sub
@@ -138,8 +148,8 @@ Public Class DialogTests
     <Fact>
     Public Sub NoKeyAfterTheTrialEndsTheProgram()
         Dim Program As Process = StartProgram(TrialOver)
-        Xdo("search --sync --onlyvisible --name ""Trial Period Expired"" windowfocus --sync key Tab space")
-        Xdo("search --sync --onlyvisible --name ""Go Retail!"" windowfocus --sync key Tab space")
+        Drive("search --sync --onlyvisible --name ""Trial Period Expired"" windowfocus --sync key Tab space")
+        Drive("search --sync --onlyvisible --name ""Go Retail!"" windowfocus --sync key Tab space")
         Assert.True(Program.WaitForExit(15000))
     End Sub
 

@@ -71,4 +71,31 @@ Public Class SelectionTests
                        Assert.Equal({110, 110, 110}, Tops())
                    End Sub)
     End Sub
+
+    <Fact>
+    Public Sub BringToFrontAndSendToBackOrderOverlappingObjectsOnThePageAndInTheFile()
+        OnANewPage(Sub(Page)
+                       Dim First As SuperPictureBox = AddPicture(Color.Red)
+                       Dim Second As SuperPictureBox = AddPicture(Color.Blue)
+                       First.Location = New Point(50, 50)
+                       Second.Location = New Point(70, 60)
+                       MainEditor.ObjectList.SelectedItem = First.Name
+                       Click(MainEditor.BringToFrontButton)
+                       Pump(500)
+                       Assert.True(First.Zorder > Second.Zorder)
+                       Assert.Equal(Color.Red.ToArgb(), PixelAt(Page, 80, 70).ToArgb())
+                       Click(MainEditor.SendToBackButton)
+                       Pump(500)
+                       Assert.True(First.Zorder < Second.Zorder)
+                       Assert.Equal(Color.Blue.ToArgb(), PixelAt(Page, 80, 70).ToArgb())
+                       Dim File As String = IO.Path.Combine(IO.Path.GetTempPath(), "pagewunder-zorder.apm")
+                       IO.File.Delete(File)
+                       WhileRunning(Sub() Click(MainEditor.Command_Save), ChooseFile(File))
+                       Dim Saved As New Xml.XmlDocument
+                       Saved.Load(File)
+                       Dim ZorderOf = Function(Name As String) CInt(Saved.SelectSingleNode("//*[@Name='" & Name & "']").Attributes("Zorder").Value)
+                       Assert.Equal(First.Zorder, ZorderOf(First.Name))
+                       Assert.True(ZorderOf(First.Name) < ZorderOf(Second.Name))
+                   End Sub)
+    End Sub
 End Class

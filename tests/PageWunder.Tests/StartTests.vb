@@ -36,4 +36,34 @@ Public Class StartTests
         Xdo("keydown Down sleep 0.3 keyup Down")
         Assert.True(Box.Top > 300)
     End Sub
+
+    <Fact>
+    Public Sub TheFullScreenButtonGivesThePageTheWholeFormAndBack()
+        Dim Normal As Rectangle = MainEditor.EditorPanel.Bounds
+        Click(MainEditor.Button4)
+        Assert.Equal(New Rectangle(Point.Empty, MainEditor.Size), MainEditor.EditorPanel.Bounds)
+        Click(MainEditor.Button4)
+        Assert.Equal(Normal, MainEditor.EditorPanel.Bounds)
+    End Sub
+
+    <Fact>
+    Public Sub EachPanelMovesWhenItsCaptionIsDragged()
+        Dim Captions() As Label = {MainEditor.ToolBoxLabel, MainEditor.ObjectListLabel, MainEditor.ObjectCaptionLabel, MainEditor.ColorPaleteLabel}
+        For Each Caption As Label In Captions
+            Dim Panel As Control = Caption.Parent
+            Dim Before As Point = Panel.Location
+            ' A user takes the caption where it shows: without a window manager the form is small
+            ' and the panels overlap.
+            Dim Shows As Func(Of Point, Boolean) = Function(p)
+                                                      Dim OnForm As Point = MainEditor.PointToClient(Caption.PointToScreen(p))
+                                                      Return MainEditor.ClientRectangle.Contains(OnForm) AndAlso MainEditor.GetChildAtPoint(OnForm) Is Panel
+                                                  End Function
+            Dim Grab As Point = (From X In Enumerable.Range(1, Caption.Width \ 10 - 1) From Y In {3, Caption.Height - 3} Select New Point(X * 10, Y)).First(Shows)
+            Xdo(InTheEditor() & "mousemove " & At(Caption, Grab.X, Grab.Y) & " sleep 0.2 mousedown 1 sleep 0.2 mousemove " & At(Caption, Grab.X + 20, Grab.Y + 30) &
+                 " sleep 0.2 mousemove " & At(Caption, Grab.X + 40, Grab.Y + 60) & " sleep 0.2 mouseup 1")
+            ' The panel follows the pointer 40 across; 60 down, less the 25 that the code takes for a title bar.
+            Assert.InRange(Panel.Left - Before.X, 40, 44)
+            Assert.InRange(Panel.Top - Before.Y, 30, 65)
+        Next
+    End Sub
 End Class
