@@ -34,7 +34,7 @@ Public Class PageTests
                        Xdo("mousemove " & At(Doc, 278, 340) & " mousedown 1 sleep 0.3 mousemove " & At(Doc, 300, 340) & " sleep 0.3 mousemove " & At(Doc, 320, 340) & " sleep 0.3 mouseup 1")
                        Assert.Equal(New Point(80, 340), Line.StartPoint)
                        Assert.Equal(322, Line.X2)
-                       Xdo(InTheEditor() & "mousemove " & At(Doc, 200, 340) & " click 1 sleep 0.3 key Delete")
+                       Xdo("mousemove " & At(Doc, 200, 340) & " click 1 key Delete", False)
                        Assert.DoesNotContain(Line, Doc.LineShapeCollection.Cast(Of SuperLineShape))
                        Assert.False(MainEditor.ObjectList.Items.Contains(Line.Name))
                    End Sub)

@@ -181,8 +181,13 @@ Public Module Screen
     ''' Acts on the X display as a user does, with xdotool, while the program runs in a message loop
     ''' of Application.Run, as the program's own (under Mono only that loop raises PreviewKeyDown).
     ''' </summary>
-    Public Sub Xdo(ByVal Arguments As String)
+    Public Sub Xdo(ByVal Arguments As String, Optional ByVal InRunLoop As Boolean = True)
         Dim Tool As Process = Process.Start(New ProcessStartInfo("timeout", "20 xdotool " & Arguments) With {.UseShellExecute = False})
+        ' Keys that a line's container takes reach it here only through DoEvents.
+        Do Until InRunLoop Or Tool.HasExited
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Loop
         Dim MessageLoop As New ApplicationContext
         Dim Ticker As New Timer With {.Interval = 20}
         ' Asked again on every tick, as a loop of the program's own may take the first request.
