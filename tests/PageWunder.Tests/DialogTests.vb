@@ -81,9 +81,6 @@ Public Class DialogTests
         Assert.Null(GetSetting("ACT"))
     End Sub
 
-    ''' <summary>
-    ''' Starts the program as a user does, with a registry of its own holding the given settings.
-    ''' </summary>
     Private ReadOnly Started As New List(Of Process)
 
     ''' <summary>A program that a failed test left running would take the next tests' pointer.</summary>
@@ -94,6 +91,9 @@ Public Class DialogTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' Starts the program as a user does, with a registry of its own holding the given settings.
+    ''' </summary>
     Private Function StartProgram(ByVal Settings As String) As Process
         Dim Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "pagewunder-child-registry")
         If IO.Directory.Exists(Folder) Then IO.Directory.Delete(Folder, True)
@@ -140,7 +140,6 @@ Public Class DialogTests
         Drive("search --sync --onlyvisible --name ""^Registration$"" mousemove --window %1 156 78 click 1")
         Assert.False(Program.HasExited)
         Drive(KeyDialog & "mousemove --window %1 242 82 click 1")
-
         Assert.True(Program.WaitForExit(15000))
         Assert.Contains("http://www.site-builder.example", IO.File.ReadAllText(BrowserLog))
     End Sub

@@ -25,21 +25,18 @@ Public Class DocumentTests
 
     <Fact>
     Public Sub EachPageSetupAndTypedSizeShapesThePage()
-        Dim Doc As SuperDocument = NewDocument()
-        Try
-            Dim Setups() As String = {"Normal", "GreetingCard", "BusinessCard", "Normal", "TriFold"}
-            Dim Sizes() As Size = {New Size(850, 1100), New Size(850, 1100), New Size(350, 200), New Size(1100, 850), New Size(1100, 850)}
-            For i As Integer = 0 To 4
-                MainEditor.ComboBox1.SelectedIndex = i
-                Assert.Equal(Setups(i), Doc.SetupType)
-                Assert.Equal(Sizes(i), Doc.Size)
-            Next
-            MainEditor.DocWidth.Text = "600"
-            MainEditor.DocHeight.Text = "400"
-            Assert.Equal(New Size(600, 400), Doc.Size)
-        Finally
-            CloseDocument()
-        End Try
+        OnANewPage(Sub(Doc)
+                       Dim Setups() As String = {"Normal", "GreetingCard", "BusinessCard", "Normal", "TriFold"}
+                       Dim Sizes() As Size = {New Size(850, 1100), New Size(850, 1100), New Size(350, 200), New Size(1100, 850), New Size(1100, 850)}
+                       For i As Integer = 0 To 4
+                           MainEditor.ComboBox1.SelectedIndex = i
+                           Assert.Equal(Setups(i), Doc.SetupType)
+                           Assert.Equal(Sizes(i), Doc.Size)
+                       Next
+                       MainEditor.DocWidth.Text = "600"
+                       MainEditor.DocHeight.Text = "400"
+                       Assert.Equal(New Size(600, 400), Doc.Size)
+                   End Sub)
     End Sub
 
     <Fact>

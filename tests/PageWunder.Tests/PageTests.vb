@@ -26,16 +26,16 @@ Public Class PageTests
 
     <Fact>
     Public Sub ALineIsDraggedLengthenedAndDeletedWithThePointer()
-        OnANewPage(Sub(Doc)
+        OnANewPage(Sub(Page)
                        Dim Line As SuperLineShape = DrawLine(60, 300, 260, 300)
-                       Xdo("mousemove " & At(Doc, 160, 300) & " mousedown 1 sleep 0.3 mousemove " & At(Doc, 170, 320) & " sleep 0.3 mousemove " & At(Doc, 180, 340) & " sleep 0.3 mouseup 1")
+                       Xdo("mousemove " & At(Page, 160, 300) & " mousedown 1 sleep 0.3 mousemove " & At(Page, 170, 320) & " sleep 0.3 mousemove " & At(Page, 180, 340) & " sleep 0.3 mouseup 1")
                        Assert.Equal(New Point(80, 340), Line.StartPoint)
                        Assert.Equal(New Point(280, 340), Line.EndPoint)
-                       Xdo("mousemove " & At(Doc, 278, 340) & " mousedown 1 sleep 0.3 mousemove " & At(Doc, 300, 340) & " sleep 0.3 mousemove " & At(Doc, 320, 340) & " sleep 0.3 mouseup 1")
+                       Xdo("mousemove " & At(Page, 278, 340) & " mousedown 1 sleep 0.3 mousemove " & At(Page, 300, 340) & " sleep 0.3 mousemove " & At(Page, 320, 340) & " sleep 0.3 mouseup 1")
                        Assert.Equal(New Point(80, 340), Line.StartPoint)
                        Assert.Equal(322, Line.X2)
-                       Xdo("mousemove " & At(Doc, 200, 340) & " click 1 key Delete", False)
-                       Assert.DoesNotContain(Line, Doc.LineShapeCollection.Cast(Of SuperLineShape))
+                       Xdo("mousemove " & At(Page, 200, 340) & " click 1 key Delete", False)
+                       Assert.DoesNotContain(Line, Page.LineShapeCollection.Cast(Of SuperLineShape))
                        Assert.False(MainEditor.ObjectList.Items.Contains(Line.Name))
                    End Sub)
     End Sub

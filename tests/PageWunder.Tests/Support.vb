@@ -183,20 +183,23 @@ Public Module Screen
     ''' </summary>
     Public Sub Xdo(ByVal Arguments As String, Optional ByVal InRunLoop As Boolean = True)
         Dim Tool As Process = Process.Start(New ProcessStartInfo("timeout", "20 xdotool " & Arguments) With {.UseShellExecute = False})
-        ' Keys that a line's container takes reach it here only through DoEvents.
-        Do Until InRunLoop Or Tool.HasExited
-            Application.DoEvents()
-            Threading.Thread.Sleep(5)
-        Loop
-        Dim MessageLoop As New ApplicationContext
-        Dim Ticker As New Timer With {.Interval = 20}
-        ' Asked again on every tick, as a loop of the program's own may take the first request.
-        AddHandler Ticker.Tick, Sub()
-                                    If Tool.HasExited Then MessageLoop.ExitThread()
-                                End Sub
-        Ticker.Start()
-        Application.Run(MessageLoop)
-        Ticker.Dispose()
+        If InRunLoop Then
+            Dim MessageLoop As New ApplicationContext
+            Dim Ticker As New Timer With {.Interval = 20}
+            ' Asked again on every tick, as a loop of the program's own may take the first request.
+            AddHandler Ticker.Tick, Sub()
+                                        If Tool.HasExited Then MessageLoop.ExitThread()
+                                    End Sub
+            Ticker.Start()
+            Application.Run(MessageLoop)
+            Ticker.Dispose()
+        Else
+            ' Keys that a line's container takes reach it here only through DoEvents.
+            Do Until Tool.HasExited
+                Application.DoEvents()
+                Threading.Thread.Sleep(5)
+            Loop
+        End If
         Pump(200)
     End Sub
 
