@@ -166,6 +166,7 @@ Partial Public Class Editor
 
                             If line1.Name = Docs(CurrentDoc).MyShapeContainer.Controls.Item(i).Name Then
                                 Docs(CurrentDoc).MyShapeContainer.Controls.RemoveAt(i)
+                                Exit For
                             End If
 
                         Next
@@ -431,8 +432,8 @@ Partial Public Class Editor
                     ' The first pasted item lands on PastePoint, and every later item keeps its
                     ' offset from that first item's original position. For example, with the
                     ' anchor at left 50, an item at left 80 and PastePoint.X 200, the item goes to
-                    ' 230. int2 also counts lines, so the anchor is only taken when the first item
-                    ' is not a line.
+                    ' 230. int2 counts only these objects, not lines, so the anchor is the first of
+                    ' them.
                     If int2 = 0 Then
                         ' anchorx and anchory are Short, so a position outside -32768 to 32767
                         ' raises an OverflowException here.
@@ -470,7 +471,7 @@ Partial Public Class Editor
                     ObjectList.Items.Add(CopyControl.name)
                 End If
 
-                int2 = int2 + 1S
+                If CopyControl.type <> "SuperLineShape" Then int2 = int2 + 1S
             Next
 
         End If

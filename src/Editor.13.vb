@@ -24,6 +24,7 @@ Partial Public Class Editor
         ' clipped. With a left offset of 12 and a clip width of 826, the image is drawn from -12
         ' at width 850.
         e.Graphics.DrawImage(DocumentToPrint, -PrintDoc.DefaultPageSettings.PrintableArea.Left, -PrintDoc.DefaultPageSettings.PrintableArea.Top, width12 + (PrintDoc.DefaultPageSettings.PrintableArea.Left * 2), height12 + (PrintDoc.DefaultPageSettings.PrintableArea.Top * 2))
+        NewBitmap12.Dispose()
 
     End Sub
 
@@ -140,6 +141,10 @@ Partial Public Class Editor
         ' Both bitmaps have the document's size, so this centring offset comes out as zero.
         Dim cp13 As New PointF(CSng(bRect13.Width / 2 - memImage.Width / 2), CSng(bRect13.Height / 2 - memImage.Height / 2))
         graphic634.DrawImage(memImage, cp13)
+        graphic634.Dispose()
+        memIgraphic.Dispose()
+        memImage.Dispose()
+        Tempgraphic.Dispose()
 
         ' DocumentToPrint is what PrintPage and the save handler read. Callers that compose a card
         ' replace it after this returns.
@@ -171,7 +176,7 @@ Partial Public Class Editor
         SaveFile.FileName = Docs(CurrentDoc).DocTag.Replace(".apm", "")
         SaveFile.Filter = "Bitmap|*.bmp"
         If SaveFile.ShowDialog = Windows.Forms.DialogResult.OK Then
-            DocumentToPrint.Save(SaveFile.FileName)
+            DocumentToPrint.Save(SaveFile.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
         End If
 
     End Sub
@@ -247,7 +252,7 @@ Partial Public Class Editor
         End Select
 
 
-        ' Failures from the print dialog or the printer are swallowed.
+        ' Failures from the print dialog or the printer are shown to the user.
         Try
             Dim Printresult As DialogResult = PrintDialog1.ShowDialog
             If Printresult = Windows.Forms.DialogResult.OK Then
@@ -256,6 +261,7 @@ Partial Public Class Editor
 
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -293,13 +299,14 @@ Partial Public Class Editor
 
     Private Sub ToolboxPanel_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ToolboxPanel.Paint
         Dim Bounds As New Rectangle(1, 1, ToolboxPanel.Width - 2, ToolboxPanel.Height - 2)
-        Dim p As New Pen(Color.Lime, 2)
+        Dim p As Pen
         If ColorMode = "Black" Then
             p = New Pen(Color.Lime, 2)
         Else
             p = New Pen(Color.Blue, 2)
         End If
         e.Graphics.DrawRectangle(p, Bounds)
+        p.Dispose()
     End Sub
 
     Private Sub Editor_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
@@ -318,6 +325,8 @@ Partial Public Class Editor
 
     Private Sub ObjectPanel_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ObjectPanel.MouseDown
         Me.BringToFront()
+        ' Only a press on the drag edge that MouseMove found resizes the panel.
+        If adjustobjectpanel = False Then Exit Sub
         Dim MouseX As Short = Cursor.Position.X
         MouseDown1 = True
         Dim MyStartWidth As Short = ObjectPanel.Width
@@ -544,9 +553,9 @@ Partial Public Class Editor
 
     Private Sub Editor_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
 
-        ' Only a delta of exactly 120 scrolls up. Every other delta scrolls down, and each step is
-        ' 15 pixels, clamped to the bar's range.
-        If e.Delta = 120 Then
+        ' A positive delta scrolls up, a negative one down, and each step is 15 pixels, clamped to
+        ' the bar's range.
+        If e.Delta > 0 Then
             If VScrollBar1.Value > 15 Then
                 VScrollBar1.Value = VScrollBar1.Value - 15
             Else

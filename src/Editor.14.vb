@@ -21,13 +21,13 @@ Partial Public Class Editor
             Select Case ViewMode
                 Case "Normal"
                     FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
-                    ' Width and Height use the panel's Left and Top from before the two lines
-                    ' below reset them. The panel leaves 180 + 15 px free on the right and 50 px
-                    ' below.
-                    EditorPanel.Width = Me.Width - EditorPanel.Left - 180 - 15
-                    EditorPanel.Height = Me.Height - EditorPanel.Top - 50
+                    ' Top and Left are put back first, as full screen sets them to 0, and Width and
+                    ' Height are taken from them. The panel leaves 180 + 15 px free on the right
+                    ' and 50 px below.
                     EditorPanel.Top = 153
                     EditorPanel.Left = 157
+                    EditorPanel.Width = Me.Width - EditorPanel.Left - 180 - 15
+                    EditorPanel.Height = Me.Height - EditorPanel.Top - 50
 
 
                 Case "FullScreen"

@@ -162,7 +162,7 @@ Partial Public Class Editor
                     VertMaker2.Width = DocumentContainer.Width - (Docs(CurrentDoc).Left * 2) + 20
 
                 End If
-                If Docs(CurrentDoc).Top + MyControl.top < 0 Then
+                If Docs(CurrentDoc).Top + MyControl.top + MyControl.height < 0 Then
 
 
                     VertMaker2.Top = EditorPanel.Top + DocumentContainer.Top - 3

@@ -263,12 +263,13 @@ Partial Public Class Editor
         MoveTbox = False
     End Sub
     Private Sub ObjectCaptionLabel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ObjectCaptionLabel.Paint
-        Dim DrawPen As New Pen(Color.Lime, 2)
+        Dim DrawPen As Pen
         If ColorMode = "Black" Then
             DrawPen = New Pen(Color.Lime, 2)
         Else
             DrawPen = New Pen(Color.Blue, 2)
         End If
+        DrawPen.Dispose()
     End Sub
 
     Private Sub ToolBoxLabel_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolBoxLabel.Move

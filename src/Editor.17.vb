@@ -329,7 +329,7 @@ Partial Public Class Editor
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles MoreColorsLink.LinkClicked
-        colors.ShowDialog()
+        If colors.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         SelectedColor.BackColor = colors.Color
         Try
             SetColor()
@@ -471,7 +471,11 @@ Partial Public Class Editor
                 Docs(CurrentDoc).BackgroundImage = background
                 updateblits1 = True
             End If
-            If cancel = True Then Exit Sub
+            If cancel = True Then
+                ModelLine.Visible = False
+                Docs(CurrentDoc).Cursor = Cursors.Arrow
+                Exit Sub
+            End If
             Dim x As New SuperLineShape
             With x
 
@@ -493,8 +497,8 @@ Partial Public Class Editor
             End With
             DisableControls(False)
 
-            SuperLineShapeNameIncrement(TotalDocs) += 1
-            x.Name = "Line" & SuperLineShapeNameIncrement(TotalDocs)
+            SuperLineShapeNameIncrement(CurrentDoc) += 1
+            x.Name = "Line" & SuperLineShapeNameIncrement(CurrentDoc)
             x.Show()
             Docs(CurrentDoc).LineShapeCollection.add(x)
             ' Bumps the counter until the name is not already in ObjectList, so list entries stay

@@ -245,6 +245,7 @@ Partial Public Class Editor
         DestinationGraphics.DrawImage(BizCard, CompilePoint)
 
 
+        DestinationGraphics.Dispose()
         Return PrintDoc
     End Function
     Public Sub OpenTheFile(ByVal FileName As String, ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -343,7 +344,9 @@ Partial Public Class Editor
                 ' FromArgb takes red, green, blue here. The rules below pick which channels ramp
                 ' from 0 to 255 across each row, for example red alone in rows 0 to 7 and red plus
                 ' blue in rows 24 to 33. Rows that match no rule stay black.
-                picNum.DrawLine(New Pen(Color.FromArgb(SetSat, SetHue, DrawHue)), Saturation, Tint, Saturation + 2, Tint + 2)
+                Dim PalettePen As New Pen(Color.FromArgb(SetSat, SetHue, DrawHue))
+                picNum.DrawLine(PalettePen, Saturation, Tint, Saturation + 2, Tint + 2)
+                PalettePen.Dispose()
                 If Tint <= 7 And Tint > -1 Then
                     SetSat += 1
                 End If
@@ -389,6 +392,7 @@ Partial Public Class Editor
 
         Next
 
+        picNum.Dispose()
         ExtenedColorPalete.BackgroundImage = ColorPalasto
 
 

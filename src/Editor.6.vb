@@ -149,6 +149,7 @@ Sub SetColorScheme(ByVal Mode As String)
         PropertyList.ForeColor = Color.Blue
         PropertyList.BackgroundColor = Color.White
         PropertyList.ColumnHeadersDefaultCellStyle.ForeColor = Color.Blue
+        PropertyList.ColumnHeadersDefaultCellStyle.BackColor = Color.White
         PropertyList.Columns.Item("Setting").DefaultCellStyle.BackColor = Color.White
         PropertyList.Columns.Item("Value").DefaultCellStyle.BackColor = Color.White
         PropertyList.DefaultCellStyle.ForeColor = Color.Blue

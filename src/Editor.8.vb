@@ -137,6 +137,7 @@ Partial Public Class Editor
                 ' lists only usable families. If FontSize.Text is not a number, every family fails
                 ' and the list stays empty.
                 baseFont = New Font(fontFamilies(t).Name, FontSize.Text)
+                baseFont.Dispose()
                 Fonts.Items.Add(fontFamilies(t).Name)
             Catch
             End Try

@@ -28,6 +28,12 @@ Partial Public Class Editor
                     sht = Docs(CurrentDoc).Controls.Item(i)
 
                     If sht.Name = ObjectList.SelectedItem Then
+                        ' The control that was current gives up its selection, as for a line below.
+                        Try
+                            MyControl.selected = False
+                            MyControl.DrawSelector = False
+                        Catch
+                        End Try
                         MyControl.refresh()
                         MyControl = sht
 
@@ -80,15 +86,14 @@ Partial Public Class Editor
                 ControlText.Text = ""
                 ControlText.Enabled = False
             End If
-            ' This Else also runs for "[Drawing Layer]", so the toolbar and text box that the
-            ' branch above disabled are enabled again here. Later type checks may disable them
-            ' once more.
+            ' The Else leaves "[Drawing Layer]" out, so the toolbar and text box that the branch
+            ' above disabled stay disabled. Later type checks may disable them once more.
             If ObjectList.SelectedItem = "[Background]" Then
                 MyControl = Docs(CurrentDoc)
                 EditorToolBar.Enabled = False
                 ControlText.Text = ""
                 ControlText.Enabled = False
-            Else
+            ElseIf ObjectList.SelectedItem <> "[Drawing Layer]" Then
                 EditorToolBar.Enabled = True
                 ControlText.Enabled = True
             End If

@@ -102,6 +102,7 @@ Public Class ListThing
             button.Height = 25
             Dim graphics As Graphics = Me.CreateGraphics
             Dim size As SizeF = graphics.MeasureString(button.Text, button.Font)
+            graphics.Dispose()
             button.Width = size.Width + 15
             If Module1.SelectedFilesTabName = button.Text Then
 

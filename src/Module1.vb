@@ -224,9 +224,9 @@ Module Module1
             ' two names must match for the association to work.
             FileTypeKey.SetValue("", "Page Wunder", Microsoft.Win32.RegistryValueKind.String)
             Dim registry2 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Page Wunder\shell\open\command")
-            ' The shell replaces %l with the opened file's long path. The quotes keep a path
-            ' containing spaces as one argument.
-            registry2.SetValue("", Application.ExecutablePath & " ""%l"" ", Microsoft.Win32.RegistryValueKind.String)
+            ' The shell replaces %l with the opened file's long path. The quotes keep each path
+            ' containing spaces, the program's and the file's, as one argument.
+            registry2.SetValue("", """" & Application.ExecutablePath & """ ""%l"" ", Microsoft.Win32.RegistryValueKind.String)
         Catch
         End Try
         'need to set the time of install for future use.
@@ -272,8 +272,8 @@ Module Module1
                             .Name = MyControl.name
                             .Left = MyControl.left
                             .OriginalLeft1 = item.Left
-                            .OriginalTop1 = item.Top
                             .Top = MyControl.Top
+                            .OriginalTop1 = item.Top
                             .Width = MyControl.Width
                             .Height = MyControl.Height
                             .BackColor = MyControl.BackColor
@@ -441,8 +441,9 @@ Module Module1
         container.AppendChild(element1)
 
         ' Microsoft.VisualBasic.Collection indexes from 1, hence these bounds. The upper bound is
-        ' read once, when the loop starts.
-        For i As Short = 1 To ControlCollection.Count
+        ' read on every pass, so that the panels added below are visited for their children too.
+        Dim i As Short = 1
+        Do While i <= ControlCollection.Count
             ControlObj = ControlCollection(i)
             ' The WinForms Controls collection indexes from 0, unlike the Collection above.
             For c As Short = 0 To ControlObj.controls.count - 1
@@ -453,7 +454,7 @@ Module Module1
                 Try
                     If MyControl.type = "SuperPanel" Then
                         ControlCollection.Add(MyControl)
-                        element1 = MyXml.CreateElement("SuperBitch")
+                        element1 = MyXml.CreateElement("SuperPanel")
                         'Add the appropriate attributes
                         attrib = MyXml.CreateAttribute("Name")
                         attrib.InnerText = MyControl.Name
@@ -866,7 +867,8 @@ Module Module1
                 Catch
                 End Try
             Next
-        Next
+            i += 1S
+        Loop
         ' Lines are written after all controls. Each entry must be a SuperLineShape or the cast
         ' throws, and this loop is outside any Try.
         For Each ShapeObj As SuperLineShape In Document.LineShapeCollection

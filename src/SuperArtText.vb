@@ -101,13 +101,13 @@ Public Class SuperArtText
                 ' Rotation changes by one degree per pixel of horizontal movement. Moving 30
                 ' pixels right from 10 gives 40.
                 Rotation += Cursor.Position.X - MoveStartX
-                If Rotation > 359 Then Rotation = 0
+                If Rotation > 359 Then Rotation -= 360
 
                 MoveStartX = Cursor.Position.X
             End If
             If MoveStartX > Cursor.Position.X Then
                 Rotation -= MoveStartX - Cursor.Position.X
-                If Rotation < 0 Then Rotation = 360
+                If Rotation < 0 Then Rotation += 360
                 MoveStartX = Cursor.Position.X
             End If
 
@@ -337,11 +337,11 @@ Public Class SuperArtText
                         Case "Top"
                             'resize the top of the control when cursor is on the top margin
                             While MoveItem = True
+                                Application.DoEvents()
                                 ' LastPosY starts at 0, so the first pass always runs unless the
                                 ' cursor sits at Y = 0.
                                 If Not Cursor.Position.Y = LastPosY Then
                                     Image = Nothing
-                                    Application.DoEvents()
                                     ' Top moves up by the same amount the height grows, so the
                                     ' bottom edge stays where it was. Top 100 and Height 40, with
                                     ' the cursor raised 10 pixels, become Top 90 and Height 50.
@@ -375,9 +375,9 @@ Public Class SuperArtText
                         Case "Left"
                             'resize the left of the control when cursor is on the left margin
                             While MoveItem = True
+                                Application.DoEvents()
 
                                 If Cursor.Position.X <> LastPosX Then
-                                    Application.DoEvents()
 
                                     Image = Nothing
                                     Left = OriginalLeft - (MoveStartX - Cursor.Position.X)
@@ -403,10 +403,10 @@ Public Class SuperArtText
                         Case "UpperLeft"
                             'resize the control when cursor is on the upper left corner
                             While MoveItem = True
+                                Application.DoEvents()
 
 
                                 If Not Cursor.Position.X = LastPosX Then
-                                    Application.DoEvents()
                                     Image = Nothing
 
                                     Left = OriginalLeft - (MoveStartX - Cursor.Position.X)
@@ -427,10 +427,10 @@ Public Class SuperArtText
                         Case "UpperRight"
                             'resize the control when cursor is on the upper right corner
                             While MoveItem = True
+                                Application.DoEvents()
 
 
                                 If Not Cursor.Position.X = LastPosX Then
-                                    Application.DoEvents()
                                     Image = Nothing
 
                                     Top = OriginalTop - (Cursor.Position.X - MoveStartX)
@@ -447,10 +447,10 @@ Public Class SuperArtText
                         Case "LowerLeft"
                             'resize the control when cursor is on the lower left corner
                             While MoveItem = True
+                                Application.DoEvents()
 
 
                                 If Not Cursor.Position.X = LastPosX Then
-                                    Application.DoEvents()
                                     Image = Nothing
 
                                     Left = OriginalLeft - (MoveStartX - Cursor.Position.X)
@@ -468,8 +468,8 @@ Public Class SuperArtText
                         Case "LowerRight"
                             'resize the control when cursor is on the lower right corner
                             While MoveItem = True
+                                Application.DoEvents()
                                 If Not Cursor.Position.X = LastPosX Then
-                                    Application.DoEvents()
                                     Image = Nothing
                                     Height = OriginalHeight + Cursor.Position.X - MoveStartX
                                     Width = OriginalWidth + Cursor.Position.X - MoveStartX
@@ -483,9 +483,12 @@ Public Class SuperArtText
 
                     End Select
                     ' One history entry is written per resize, as "width:height" before and after,
-                    ' for example "120:40" to "150:50".
+                    ' for example "120:40" to "150:50". A resize at the top or left moves the
+                    ' control too, and its new place becomes the committed one.
                     Docs(CurrentDoc).History.Add(Name, "Resize", OriginalWidth & ":" & OriginalHeight, Width & ":" & Height)
                     Docs(CurrentDoc).History.Index = 20
+                    originalLeft1 = Left
+                    originaltop1 = Top
 
                     updateblits1 = True
                     Cursor = Cursors.Arrow
@@ -512,7 +515,7 @@ Public Class SuperArtText
 
 
                         'If the cursor is moved horizontally then move the control left or right
-                        If Cursor.Position.X > MoveStartX Then
+                        If Cursor.Position.X >= MoveStartX Then
                             Left = OriginalLeft + Cursor.Position.X - MoveStartX
 
                         End If
@@ -521,7 +524,7 @@ Public Class SuperArtText
                             Left = OriginalLeft - (MoveStartX - Cursor.Position.X)
                         End If
                         'Update the control position only when mouse cursor is moving vertically
-                        If Cursor.Position.Y > MoveStartY Then
+                        If Cursor.Position.Y >= MoveStartY Then
                             Top = OriginalTop + Cursor.Position.Y - MoveStartY
 
                         End If

@@ -113,6 +113,8 @@ Public Class SuperDocument
 
         sz = gr.MeasureString("INSIDE RIGHT", f1)
         gr.DrawString("INSIDE RIGHT", f1, Brushes.LightGray, (Me.Width - ((Me.Width / 2) / 2)) - sz.Width / 2, (Me.Height / 2) + 10)
+        f1.Dispose()
+        gr.Dispose()
 
     End Sub
 
@@ -220,6 +222,7 @@ Public Class SuperDocument
     ' Each resize replaces gr with graphics for the new size. gr stays Nothing until the first
     ' Resize, so DrawGrid and DrawTriFold need one to have happened. Drawing done this way is
     ' wiped by the next repaint.
+    If gr IsNot Nothing Then gr.Dispose()
     gr = Me.CreateGraphics
   End Sub
 

@@ -373,14 +373,14 @@ Public Class SuperLabel
                             Exit While
                         End If
                         ' Both X branches work out origx plus the cursor offset. When the cursor
-                        ' is back at MouseX, Left is left unchanged.
-                        If Cursor.Position.X > MouseX Then
+                        ' is back at MouseX, Left is origx again.
+                        If Cursor.Position.X >= MouseX Then
                             Me.Left = origx + (Cursor.Position.X - MouseX)
                         End If
                         If Cursor.Position.X < MouseX Then
                             Me.Left = origx - (MouseX - Cursor.Position.X)
                         End If
-                        If Cursor.Position.Y > MouseY Then
+                        If Cursor.Position.Y >= MouseY Then
                             Me.Top = origy + (Cursor.Position.Y - MouseY)
                         End If
                         If Cursor.Position.Y < MouseY Then
@@ -443,6 +443,7 @@ Public Class SuperLabel
             Dim pen As New Pen(BorderColor, Me.BorderWidth)
             pen.DashStyle = BorderDashStyle
             e.Graphics.DrawRectangle(pen, Rect)
+            pen.Dispose()
             If DrawBorderDouble = True Then
                 ' The inner rectangle sits BorderWidth + 3 pixels in. With Width 100 and
                 ' BorderWidth 2 it gets X 5 and width 100 - 10.5 = 89.5, which VB rounds half to
@@ -451,6 +452,7 @@ Public Class SuperLabel
                 Dim pen2 As New Pen(BorderColor, 1)
                 pen2.DashStyle = BorderDashStyle
                 e.Graphics.DrawRectangle(pen2, Rect2)
+                pen2.Dispose()
             End If
         End If
         ' The hover outline is drawn only when the selector is off; the selector replaces it.
@@ -462,6 +464,7 @@ Public Class SuperLabel
                     mypen = New Pen(System.Drawing.Color.BlueViolet, 2)
                     MyRect = New Rectangle(0, 0, Me.Width, Me.Height)
                     e.Graphics.DrawRectangle(mypen, MyRect)
+                    mypen.Dispose()
                 End If
 
         Else
@@ -504,6 +507,8 @@ Public Class SuperLabel
             e.Graphics.DrawRectangle(StarPen, MySquare)
             MySquare = New Rectangle(Me.Width - 5, (Me.Height / 2) - 2, 4, 4)
             e.Graphics.DrawRectangle(blackpen, MySquare)
+            StarPen.Dispose()
+            blackpen.Dispose()
         End If
     End Sub
 

@@ -149,9 +149,9 @@ Public Class SuperLineShape
                     Select Case SizeOrientation
                         Case "Left"
                             Do While MoveItem = True
+                                Application.DoEvents()
                                 If Cursor.Position.X = PrevCursorPos Then Continue Do
 #Enable Warning BC42016 ' Conversion From Object To Short Is an Implicit conversion
-                                Application.DoEvents()
                                 ' For example, origX1 = 50 with a start at 200 and the cursor at
                                 ' 180 gives X1 = 50 - 20 = 30.
                                 X1 = origX1 - (startx - Cursor.Position.X)
@@ -196,8 +196,8 @@ Public Class SuperLineShape
 #Enable Warning BC42016 ' Conversion From Object To Short Is an Implicit conversion
                         ' Each end moves by the cursor offset. A start at 300 with the cursor at
                         ' 320 moves X1 and X2 right by 20. When the cursor equals the start,
-                        ' nothing is assigned in that axis.
-                        If Cursor.Position.X > startx Then
+                        ' that axis is back where it began.
+                        If Cursor.Position.X >= startx Then
                             X1 = xleft + (Cursor.Position.X - startx)
                             X2 = xright + (Cursor.Position.X - startx)
                         End If
@@ -205,7 +205,7 @@ Public Class SuperLineShape
                             X1 = xleft - (startx - Cursor.Position.X)
                             X2 = xright - (startx - Cursor.Position.X)
                         End If
-                        If Cursor.Position.Y > starty Then
+                        If Cursor.Position.Y >= starty Then
                             Y1 = xtop + (Cursor.Position.Y - starty)
                             Y2 = xbottom + (Cursor.Position.Y - starty)
                         End If
@@ -294,5 +294,7 @@ Public Class SuperLineShape
         If DrawSelector = False Then Exit Sub
         Dim GreenPen As New Pen(Color.Lime)
         Dim TickPen As New Pen(Color.Black)
+        GreenPen.Dispose()
+        TickPen.Dispose()
     End Sub
 End Class

@@ -56,15 +56,15 @@ Public Class SuperPanel
                     End If
 #Disable Warning BC42016 ' Conversion From Object To Integer Is an Implicit conversion
 #Disable Warning BC42016 ' Conversion From Object To Integer Is an Implicit conversion
-                    If Cursor.Position.X > startx Then
+                    If Cursor.Position.X >= startx Then
                         ' For example, starting at 400 with the cursor at 430 moves Left from
-                        ' xleft to xleft + 30. Returning to the start leaves that axis unchanged.
+                        ' xleft to xleft + 30. Returning to the start puts that axis back.
                         Me.Left = xleft + (Cursor.Position.X - startx)
                     End If
                     If Cursor.Position.X < startx Then
                         Me.Left = xleft - (startx - Cursor.Position.X)
                     End If
-                    If Cursor.Position.Y > starty Then
+                    If Cursor.Position.Y >= starty Then
                         Me.Top = xtop + (Cursor.Position.Y - starty)
                     End If
                     If Cursor.Position.Y < starty Then
@@ -88,13 +88,13 @@ Public Class SuperPanel
                 Do While MoveItem = True
                     System.Windows.Forms.Application.DoEvents()
 #Disable Warning BC42016 ' Conversion From Object To Integer Is an Implicit conversion
-                    If Cursor.Position.X > startx Then
+                    If Cursor.Position.X >= startx Then
                         Me.Width = xwidth + (Cursor.Position.X - startx)
                     End If
                     If Cursor.Position.X < startx Then
                         Me.Width = xwidth - (startx - Cursor.Position.X)
                     End If
-                    If Cursor.Position.Y > starty Then
+                    If Cursor.Position.Y >= starty Then
                         Me.Height = xheight + (Cursor.Position.Y - starty)
                     End If
                     If Cursor.Position.Y < starty Then
@@ -133,6 +133,7 @@ Public Class SuperPanel
             ' visible.
             If Me.Parent.BackColor = HoverColor Then RedPen.Color = AlternateHoverColor
             e.Graphics.DrawRectangle(RedPen, RedRectangle)
+            RedPen.Dispose()
         End If
         If MouseOver = False Then
             ' Panels matching the parent color or transparent get a dashed outline so they can
@@ -142,6 +143,7 @@ Public Class SuperPanel
                 Dim RedPen As New Pen(Color.CornflowerBlue, 2)
                 RedPen.DashStyle = DashStyle.DashDot
                 e.Graphics.DrawRectangle(RedPen, RedRectangle)
+                RedPen.Dispose()
             End If
 
         End If

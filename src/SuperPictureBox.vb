@@ -315,6 +315,7 @@ Public Class SuperPictureBox
                     Select Case SizeOrientation
                         Case "Top"
                             Do While MoveItem = True
+                                Application.DoEvents()
 
 
                                 ' Lastmouy starts at 0, so the first pass runs unless the cursor
@@ -322,14 +323,14 @@ Public Class SuperPictureBox
                                 ' moved.
                                 If System.Windows.Forms.Cursor.Position.Y <> Lastmouy Then
                                     Me.BackgroundImage = Nothing
-                                    Application.DoEvents()
                                     Me.Top = OldTop - (mouy - System.Windows.Forms.Cursor.Position.Y)
                                     Me.Height = OldHeight + mouy - System.Windows.Forms.Cursor.Position.Y
                                     Lastmouy = System.Windows.Forms.Cursor.Position.Y
-                                    ' The minimum height is 10. Top is not adjusted when this
-                                    ' clamp applies.
+                                    ' The minimum height is 10. When this clamp applies, Top stays
+                                    ' 10 above the bottom edge.
                                     If Me.Height < 10 Then
                                         Me.Height = 10
+                                        Me.Top = OldTop + OldHeight - 10
                                     End If
                                 End If
 
@@ -351,10 +352,10 @@ Public Class SuperPictureBox
 
                         Case "Left"
                             Do While MoveItem = True
+                                Application.DoEvents()
 
 
                                 If System.Windows.Forms.Cursor.Position.X <> Lastmoux Then
-                                    Application.DoEvents()
                                     Me.BackgroundImage = Nothing
                                     Me.Left = OldLeft - (moux - System.Windows.Forms.Cursor.Position.X)
                                     Me.Width = OldWidth + (moux - System.Windows.Forms.Cursor.Position.X)
@@ -385,9 +386,9 @@ Public Class SuperPictureBox
                         ' so a 100x50 box becomes 120x70.
                         Case "UpperLeft"
                             Do While MoveItem = True
+                                Application.DoEvents()
 
                                 If System.Windows.Forms.Cursor.Position.X <> Lastmoux Then
-                                    Application.DoEvents()
                                     Me.BackgroundImage = Nothing
                                     Me.Left = OldLeft - (moux - System.Windows.Forms.Cursor.Position.X)
                                     Me.Top = OldTop - (moux - System.Windows.Forms.Cursor.Position.X)
@@ -408,10 +409,10 @@ Public Class SuperPictureBox
 
                         Case "UpperRight"
                             Do While MoveItem = True
+                                Application.DoEvents()
                                 If System.Windows.Forms.Cursor.Position.X <> Lastmoux Then
 
 
-                                    Application.DoEvents()
                                     Me.BackgroundImage = Nothing
                                     Me.Top = OldTop - (System.Windows.Forms.Cursor.Position.X - moux)
                                     Me.Width = OldWidth + (System.Windows.Forms.Cursor.Position.X - moux)
@@ -429,8 +430,8 @@ Public Class SuperPictureBox
 
                         Case "LowerLeft"
                             Do While MoveItem = True
+                                Application.DoEvents()
                                 If System.Windows.Forms.Cursor.Position.X <> Lastmoux Then
-                                    Application.DoEvents()
                                     Me.BackgroundImage = Nothing
                                     Me.Left = OldLeft - (moux - System.Windows.Forms.Cursor.Position.X)
                                     Me.Width = OldWidth + (moux - System.Windows.Forms.Cursor.Position.X)
@@ -448,8 +449,8 @@ Public Class SuperPictureBox
 
                         Case "LowerRight"
                             Do While MoveItem = True
+                                Application.DoEvents()
                                 If System.Windows.Forms.Cursor.Position.X <> Lastmoux Then
-                                    Application.DoEvents()
                                     Me.BackgroundImage = Nothing
                                     Me.Height = OldHeight + (System.Windows.Forms.Cursor.Position.X - moux)
                                     Me.Width = OldWidth + (System.Windows.Forms.Cursor.Position.X - moux)
@@ -504,9 +505,9 @@ Public Class SuperPictureBox
                         End If
 
                         ' Left follows the cursor offset. Left 200 with the cursor moved from 500
-                        ' to 530 gives 230. When the cursor X equals the start, neither branch
-                        ' assigns.
-                        If System.Windows.Forms.Cursor.Position.X > moux Then
+                        ' to 530 gives 230. When the cursor X equals the start, Left is OldLeft
+                        ' again.
+                        If System.Windows.Forms.Cursor.Position.X >= moux Then
                             Me.Left = OldLeft + (System.Windows.Forms.Cursor.Position.X - moux)
 
                         End If
@@ -515,7 +516,7 @@ Public Class SuperPictureBox
 
                         End If
 
-                        If System.Windows.Forms.Cursor.Position.Y > mouy Then
+                        If System.Windows.Forms.Cursor.Position.Y >= mouy Then
                             Me.Top = OldTop + (System.Windows.Forms.Cursor.Position.Y - mouy)
                         End If
                         If System.Windows.Forms.Cursor.Position.Y < mouy Then
@@ -563,6 +564,7 @@ Public Class SuperPictureBox
             Dim myPen As New Pen(BorderColor, BorderWidth)
             myPen.DashStyle = BorderDashStyle
             e.Graphics.DrawRectangle(myPen, MyRect)
+            myPen.Dispose()
             If DrawBorderDouble = True Then
                 ' The Double from 6.5 is converted to Integer with round-half-to-even. With
                 ' BorderWidth 2, Width 100 gives 89.5 and rounds to 90, and Width 101 gives 90.5
@@ -571,6 +573,7 @@ Public Class SuperPictureBox
                 Dim myPen1 As New Pen(BorderColor, 1)
                 myPen1.DashStyle = BorderDashStyle
                 e.Graphics.DrawRectangle(myPen1, MyRect1)
+                myPen1.Dispose()
             End If
 
         End If
@@ -586,6 +589,7 @@ Public Class SuperPictureBox
 
 
                 e.Graphics.DrawRectangle(myPen, MyRect)
+                myPen.Dispose()
 
             End If
         Else
@@ -632,6 +636,8 @@ Public Class SuperPictureBox
             e.Graphics.DrawRectangle(lgreen, MyRect)
             MyRect = New Rectangle((Me.Width - 5), (Me.Height / 2) - 2, 4, 4)
             e.Graphics.DrawRectangle(black, MyRect)
+            lgreen.Dispose()
+            black.Dispose()
 
         End If
     End Sub

@@ -33,6 +33,19 @@ Public Class ClipboardTests
     End Sub
 
     <Fact>
+    Public Sub ALineCopiedFirstLeavesTheObjectsAfterItAtThePoint()
+        OnANewPage(Sub(Page)
+                       Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(300, 100, 100, 30))
+                       PageTests.DrawLine(50, 50, 150, 50)
+                       SelectionTests.HoldingCtrl(Sub() SelectionTests.ClickAt(Box, 20, 15))
+                       Assert.Equal(2, SelectedObjects.Count)
+                       Menu("Copy")
+                       PasteAt(400, 400)
+                       Assert.Contains(Page.Controls.OfType(Of SuperLabel)(), Function(c) c IsNot Box And c.Location = New Point(400, 400))
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CutTakesTheObjectAwayAndPasteBringsItBackUnderItsName()
         Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(60, 800, 120, 40))
         Menu("Cut")

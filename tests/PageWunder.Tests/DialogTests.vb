@@ -47,6 +47,7 @@ Public Class DialogTests
             Assert.Equal("Agreed", GetSetting("LA"))
             Assert.Equal("White", GetSetting("Theme"))
             Assert.Equal(Date.Today, CDate(GetSetting("InstDate")))
+            Assert.Equal("""" & Application.ExecutablePath & """ ""%l"" ", Registry.ClassesRoot.OpenSubKey("Page Wunder\shell\open\command").GetValue(""))
             Assert.Contains("This is day 1 of Your 30 day trial period", Seen(0))
             Assert.Contains("Do you have a registration key", Seen(1))
             Seen.Clear()

@@ -39,6 +39,7 @@ Public Class OutputTests
             Dim File As String = IO.Path.Combine(IO.Path.GetTempPath(), "pagewunder-page.bmp")
             IO.File.Delete(File)
             WhileRunning(Sub() Click(MainEditor.SaveImageof), ChooseFile(File))
+            Assert.Equal("BM", Text.Encoding.ASCII.GetString(IO.File.ReadAllBytes(File), 0, 2))
             Using Saved As New Bitmap(File)
                 Assert.Equal(Doc.Size, Saved.Size)
                 Assert.Equal(Color.Red.ToArgb(), Saved.GetPixel(610, 910).ToArgb())

@@ -48,12 +48,24 @@ Public Class PageTests
                        WhileRunning(Sub() Click(MainEditor.Button6), Sub() Click(MainEditor.Button6))
                        Assert.True(cancel)
                        Assert.Same(Background, Page.BackgroundImage)
+                       Assert.Equal(Cursors.Arrow, Page.Cursor)
                        Xdo("mousemove " & At(Page, 100, 100) & " mousedown 1 sleep 0.2 mousemove " & At(Page, 150, 125) &
                            " sleep 0.2 mousemove " & At(Page, 200, 150) & " sleep 0.2 mouseup 1")
                        ParkPointer()
                        Assert.Equal(0, Page.LineShapeCollection.Count)
                        Assert.Equal(Color.Green.ToArgb(), PixelAt(Page, 150, 125).ToArgb())
                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheWheelTurnedUpScrollsThePageUpWhateverItsStep()
+        MainEditor.VScrollBar1.Value = 100
+        Run(MainEditor, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 240))
+        Assert.Equal(-85, Doc.Top)
+        Run(MainEditor, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, -120))
+        Assert.Equal(-100, Doc.Top)
+        MainEditor.VScrollBar1.Value = 0
+        Run(MainEditor, "VScrollBar1_Scroll", MainEditor.VScrollBar1, Nothing)
     End Sub
 
     <Fact>

@@ -125,6 +125,19 @@ Public Class PropertyTests
     End Sub
 
     <Fact>
+    Public Sub MoreColoursTakesTheDialogsColourOnlyOnOK()
+        Dim Press = Function(Choice As String) As Action
+                        Return Sub() AllControls(WaitForForm(Function(f) f.GetType().Name = "DialogForm")).OfType(Of Button).First(Function(b) b.Text = Choice).PerformClick()
+                    End Function
+        MainEditor.colors.Color = Color.Teal
+        WhileRunning(Sub() Run(MainEditor, "LinkLabel1_LinkClicked", MainEditor.MoreColorsLink, Nothing), Press("OK"))
+        Assert.Equal(Color.Teal.ToArgb(), MainEditor.SelectedColor.BackColor.ToArgb())
+        Click(MainEditor.PictureBox1)
+        WhileRunning(Sub() Run(MainEditor, "LinkLabel1_LinkClicked", MainEditor.MoreColorsLink, Nothing), Press("Cancel"))
+        Assert.Equal(MainEditor.PictureBox1.BackColor, MainEditor.SelectedColor.BackColor)
+    End Sub
+
+    <Fact>
     Public Sub AClickAnywhereOnTheExtendedPaletteTakesTheColourShownThere()
         Dim Palette As Panel = MainEditor.ExtenedColorPalete
         ' In the bottom strip, below the palette picture that is tiled over the panel.

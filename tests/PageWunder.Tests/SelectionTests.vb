@@ -1,12 +1,12 @@
 <Collection("Editor")>
 Public Class SelectionTests
     ''' <summary>A click with the real pointer at a point of a control, in the editor's window.</summary>
-    Private Shared Sub ClickAt(ByVal Target As Control, ByVal X As Integer, ByVal Y As Integer)
+    Public Shared Sub ClickAt(ByVal Target As Control, ByVal X As Integer, ByVal Y As Integer)
         Xdo(InTheEditor() & "mousemove " & At(Target, X, Y) & " mousedown 1 sleep 0.15 mouseup 1")
     End Sub
 
     ''' <summary>Runs Action while Ctrl is held down in the editor's window.</summary>
-    Private Shared Sub HoldingCtrl(ByVal Action As Action)
+    Public Shared Sub HoldingCtrl(ByVal Action As Action)
         Xdo(InTheEditor() & "keydown ctrl")
         Action()
         Xdo("keyup ctrl")
@@ -34,6 +34,19 @@ Public Class SelectionTests
                        Assert.Empty(Page.Controls.OfType(Of SuperLabel))
                        Assert.Equal(0, Page.LineShapeCollection.Count)
                        Assert.Equal({"[Background]"}, MainEditor.ObjectList.Items.Cast(Of String).ToArray())
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnObjectChosenInTheListTakesTheSelectorFromTheCurrentOne()
+        OnANewPage(Sub(Page)
+                       Dim First As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(50, 50, 120, 30))
+                       Dim Second As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(250, 50, 120, 30))
+                       Assert.True(Second.DrawSelector)
+                       MainEditor.ObjectList.SelectedItem = First.Name
+                       Assert.Same(First, MyControl)
+                       Assert.True(First.DrawSelector)
+                       Assert.False(Second.DrawSelector)
                    End Sub)
     End Sub
 

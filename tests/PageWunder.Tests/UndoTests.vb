@@ -18,15 +18,17 @@ Public Class UndoTests
         Dim Picture As SuperPictureBox = AddPicture(Color.Purple)
         Picture.Location = New Point(50, 150)
         Pump(100)
-        ' The corner follows the pointer's X, until the pointer next moves after the release.
+        ' The corner follows the pointer's X until the release.
         DragBy(Picture, Picture.Width - 2, Picture.Height - 2, 30, 30)
-        Dim Resized As Size = Picture.Size
-        Assert.InRange(Resized.Width, 70, 73)
-        Assert.Equal(Resized.Width - 10, Resized.Height)
+        Dim Resized As New Size(70, 60)
+        Assert.Equal(Resized, Picture.Size)
         Click(MainEditor.UndoMoves)
         Assert.Equal(New Size(40, 30), Picture.Size)
         Click(MainEditor.RedoMoves)
         Assert.Equal(Resized, Picture.Size)
+        ' Dragged down past the smallest height, the top handle leaves the bottom edge in place.
+        DragBy(Picture, 35, 2, 0, 80)
+        Assert.Equal(New Rectangle(50, 200, 70, 10), Picture.Bounds)
     End Sub
 
     <Fact>
