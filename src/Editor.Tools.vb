@@ -1,5 +1,4 @@
 Imports System.Drawing.Text
-Imports Microsoft.DirectX.Direct3D
 Imports System.Math
 Partial Public Class Editor
     Inherits System.Windows.Forms.Form

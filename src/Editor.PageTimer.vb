@@ -1,6 +1,4 @@
 Imports System.Security.Cryptography
-Imports Microsoft.DirectX
-Imports Microsoft.DirectX.Direct3D
 Imports System.Runtime.InteropServices
 Imports System.Drawing.Drawing2D
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement.ToolBar

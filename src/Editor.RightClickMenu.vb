@@ -7,7 +7,6 @@ Imports System.Runtime.InteropServices
 Imports System.ComponentModel
 Imports System.Windows.Forms
 Imports System.Media
-Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility
 Imports PageWunder.SuperArtText
 Imports System.Security.Cryptography
 Imports Microsoft.Win32

@@ -1,7 +1,5 @@
 Imports Microsoft.VisualBasic
 Imports System.Collections.Generic
-Imports Microsoft.DirectX
-Imports Microsoft.DirectX.Direct3D
 Imports System.ComponentModel
 
 Partial Public Class Editor

@@ -1,5 +1,3 @@
-Imports Microsoft.DirectX.Direct3D
-Imports Microsoft.DirectX
 Imports System.Drawing.Color
 Partial Public Class Editor
     Inherits System.Windows.Forms.Form

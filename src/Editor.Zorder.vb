@@ -1,9 +1,6 @@
 Option Explicit On
 Option Infer Off
 
-Imports Microsoft.DirectX.Direct3D
-Imports Microsoft.DirectX.Direct3DX
-Imports Microsoft.DirectX
 Imports System.Collections.Generic
 Imports System.Drawing.Drawing2D
 Imports Microsoft.VisualBasic.PowerPacks

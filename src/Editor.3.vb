@@ -1,5 +1,0 @@
-Imports System.Drawing.Imaging
-Partial Public Class Editor
-    Inherits System.Windows.Forms.Form
-
-End Class
