@@ -14,7 +14,7 @@ Partial Public Class Editor
             updateblits1 = True
         End If
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub PictureButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureButton.Click
         ItemToAdd = New SuperPictureBox
         ' The counter is raised before it is used, so the number in the name is the counter's new
         ' value.

@@ -14,8 +14,8 @@ Partial Class Editor
     Friend WithEvents Timer3 As System.Windows.Forms.Timer
     Friend WithEvents Link_Help As System.Windows.Forms.LinkLabel
     Friend WithEvents OutPutPreview As System.Windows.Forms.Button
-    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
-    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents ColorSchemePicture As System.Windows.Forms.PictureBox
+    Friend WithEvents FullScreenButton As System.Windows.Forms.Button
     Friend WithEvents ColorPaletPanel As System.Windows.Forms.Panel
     Friend WithEvents PictureBox6 As System.Windows.Forms.PictureBox
     Friend WithEvents PictureBox7 As System.Windows.Forms.PictureBox
@@ -47,7 +47,7 @@ Partial Class Editor
     Friend WithEvents DST As System.Windows.Forms.PictureBox
     Friend WithEvents DSB As System.Windows.Forms.PictureBox
     Friend WithEvents Timer4 As System.Windows.Forms.Timer
-    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents DrawLineButton As System.Windows.Forms.Button
     Friend WithEvents Timer5 As System.Windows.Forms.Timer
     Friend WithEvents AlignLeftButton As System.Windows.Forms.Label
     Friend WithEvents AlignRightButton As System.Windows.Forms.Label

@@ -8,7 +8,7 @@ Partial Public Class Editor
 
 #End Region
 #Region "CreateDocuments"
-    Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewDocument.Click
+    Private Sub NewDocument_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewDocument.Click
         ' The limit counts open tab buttons, not TotalDocs. Closed slots are never reused, so
         ' TotalDocs keeps growing past fifteen.
         If OpenFilesList.AvailButtons.Count = 15 Then 'If 15 files are already open...

@@ -5,7 +5,7 @@ Partial Public Class Editor
         ObjectList.SelectedItem = Name
         Objectlist_SelectedIndexChanged(sender, e)
     End Sub
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click, Button5.Click
+    Private Sub AddText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextButton.Click, ArtTextButton.Click
         DrawRect = True
         Docs(CurrentDoc).Cursor = Cursors.Cross
         AddaControl = True
@@ -39,10 +39,10 @@ Partial Public Class Editor
         DSR.Visible = False
         DST.Visible = False
         DSB.Visible = False
-        ' Button5 adds art text the same way, named as Paste names art text.
-        Dim Prefix As String = If(sender Is Button5, "CoolerText", "Text")
-        Dim NameIncrement() As Integer = If(sender Is Button5, SuperCoolTextIncrement, SuperLabelNameIncrement)
-        If sender Is Button5 Then
+        ' ArtTextButton adds art text the same way, named as Paste names art text.
+        Dim Prefix As String = If(sender Is ArtTextButton, "CoolerText", "Text")
+        Dim NameIncrement() As Integer = If(sender Is ArtTextButton, SuperCoolTextIncrement, SuperLabelNameIncrement)
+        If sender Is ArtTextButton Then
             ItemToAdd = New SuperArtText
         Else
             ItemToAdd = New SuperLabel
@@ -125,7 +125,7 @@ Partial Public Class Editor
         ControlDown = False
         updateblits1 = True
     End Sub
-    Private Sub YourEliteSpaceBook_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Editor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ColorDestination = "Forecolor"
         Dim fontFamilies As FontFamily()
         fontFamilies = FontFamily.GetFamilies(Me.CreateGraphics)
@@ -142,7 +142,7 @@ Partial Public Class Editor
             Catch
             End Try
         Next
-        ComboBox1.SelectedIndex = 0
+        PageSetupList.SelectedIndex = 0
         TotalDocs = 0 'just a default setting
         ' Each per-document array gets TotalDocs + 1 elements, one slot per document, all indexed
         ' by CurrentDoc. With TotalDocs = 0 there is one slot, index 0.
@@ -224,7 +224,7 @@ Partial Public Class Editor
         Offs.Show()
 
     End Sub
-    Private Sub ListBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ObjectList.KeyDown
+    Private Sub ObjectList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ObjectList.KeyDown
         If e.KeyCode = Keys.Delete Then
             Dim Counter As Short
             For Counter = 0 To Docs(CurrentDoc).Controls.Count - 1

@@ -5,14 +5,11 @@ Partial Public Class Editor
 
     End Sub
     Private Sub PrintDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDoc.PrintPage
-        Dim bRect12 As New RectangleF
-        bRect12 = e.Graphics.VisibleClipBounds
+        Dim PrintArea As RectangleF = e.Graphics.VisibleClipBounds
         ' Mono's printer graphics has no clip of its own: there the page is the area to draw on.
-        If bRect12.IsEmpty Then bRect12 = e.PageBounds
-        Dim cp12 As New PointF(CSng(bRect12.Width / 2 - DocumentToPrint.Width / 2), CSng(bRect12.Height / 2 - DocumentToPrint.Height / 2))
-        Dim width12 As Short = (bRect12.Width)
-        Dim height12 As Short = (bRect12.Height)
-        Dim NewBitmap12 As New Bitmap(width12, height12)
+        If PrintArea.IsEmpty Then PrintArea = e.PageBounds
+        Dim PageWidth As Short = PrintArea.Width
+        Dim PageHeight As Short = PrintArea.Height
 
         ' Only a document exactly 1100 wide is turned. RotateFlip changes DocumentToPrint itself,
         ' not a copy.
@@ -23,28 +20,27 @@ Partial Public Class Editor
         ' twice that offset to the size stretches the image across the whole sheet, with the edges
         ' clipped. With a left offset of 12 and a clip width of 826, the image is drawn from -12
         ' at width 850.
-        e.Graphics.DrawImage(DocumentToPrint, -PrintDoc.DefaultPageSettings.PrintableArea.Left, -PrintDoc.DefaultPageSettings.PrintableArea.Top, width12 + (PrintDoc.DefaultPageSettings.PrintableArea.Left * 2), height12 + (PrintDoc.DefaultPageSettings.PrintableArea.Top * 2))
-        NewBitmap12.Dispose()
+        e.Graphics.DrawImage(DocumentToPrint, -PrintDoc.DefaultPageSettings.PrintableArea.Left, -PrintDoc.DefaultPageSettings.PrintableArea.Top, PageWidth + (PrintDoc.DefaultPageSettings.PrintableArea.Left * 2), PageHeight + (PrintDoc.DefaultPageSettings.PrintableArea.Top * 2))
 
     End Sub
 
     Private Function GetSnapShot(ByVal sender As System.Object, ByVal e As System.EventArgs) As Bitmap
 
-        Dim Grid12 As Boolean = False
-        Dim snap12 As Boolean = False
+        Dim GridWasShown As Boolean = False
+        Dim HelpersWereShown As Boolean = False
         If Docs(CurrentDoc).Grid Then
             Docs(CurrentDoc).Grid = False
-            Grid12 = True
+            GridWasShown = True
         End If
         If Docs(CurrentDoc).ShowHelperStuff Then
             Docs(CurrentDoc).ShowHelperStuff = False
-            snap12 = True
+            HelpersWereShown = True
         End If
 
         ' Any grid or helper overlay that was on is switched off for the capture and switched back
         ' on at the end, so neither appears in the saved or printed image.
-        Dim NewBitmap12 As New Bitmap(Docs(CurrentDoc).Width, Docs(CurrentDoc).Height)
-        Dim graphic634 As Graphics = Graphics.FromImage(NewBitmap12)
+        Dim Snapshot As New Bitmap(Docs(CurrentDoc).Width, Docs(CurrentDoc).Height)
+        Dim SnapshotGraphics As Graphics = Graphics.FromImage(Snapshot)
 
         ' The capture copies what is on screen inside DocumentContainer, so every panel and ruler
         ' that can overlap it is hidden first and shown again afterwards.
@@ -63,8 +59,8 @@ Partial Public Class Editor
         ' released only after all tiles are copied.
         Dim hdc As IntPtr = memIgraphic.GetHdc
         Dim hdcDest As IntPtr = Tempgraphic.GetHdc
-        Dim height12 As Integer = Docs(CurrentDoc).Height
-        Dim bRect12 As Integer = Docs(CurrentDoc).Width
+        Dim PageHeight As Integer = Docs(CurrentDoc).Height
+        Dim PageWidth As Integer = Docs(CurrentDoc).Width
         ObjectList.SelectedItem = "[Background]"
 
 
@@ -72,59 +68,59 @@ Partial Public Class Editor
         ' so that tile fills the container, repainted, then copied to the same offset in memImage.
         ' Under Mono the scrolled page is painted on screen only once its events are handled, hence
         ' the DoEvents before each copy.
-        Dim RowOuterLoop12 As Integer = height12 \ DocumentContainer.Height
-        Dim RowRemainder12 As Single = height12 Mod DocumentContainer.Height
+        Dim FullRows As Integer = PageHeight \ DocumentContainer.Height
+        Dim RowRemainder As Single = PageHeight Mod DocumentContainer.Height
 
-        Dim ColOuterLoop12 As Integer = bRect12 \ DocumentContainer.Width
-        Dim ColRemainder12 As Single = bRect12 Mod DocumentContainer.Width
-        Dim Rowindex22 As Short
-        Dim Colindex22 As Short
-        Dim x12 As Short
-        Dim y12 As Short
+        Dim FullColumns As Integer = PageWidth \ DocumentContainer.Width
+        Dim ColumnRemainder As Single = PageWidth Mod DocumentContainer.Width
+        Dim Row As Short
+        Dim Column As Short
+        Dim TileX As Short
+        Dim TileY As Short
         ' Both loop bounds are inclusive. A 1100-high document in a 500-high container gives rows
         ' at 0, 500 and 1000.
-        For Colindex22 = 0 To CShort(ColOuterLoop12)
+        For Column = 0 To CShort(FullColumns)
             ' Tile offsets are held as Short, so a document larger than 32767 pixels in either
             ' direction overflows here.
-            x12 = CShort(Colindex22 * DocumentContainer.Width)
-            Docs(CurrentDoc).Left = -(x12)
+            TileX = CShort(Column * DocumentContainer.Width)
+            Docs(CurrentDoc).Left = -(TileX)
 
-            For Rowindex22 = 0 To CShort(RowOuterLoop12)
-                y12 = CShort(Rowindex22 * DocumentContainer.Height)
-                Docs(CurrentDoc).Top = -(y12)
+            For Row = 0 To CShort(FullRows)
+                TileY = CShort(Row * DocumentContainer.Height)
+                Docs(CurrentDoc).Top = -(TileY)
                 DocumentContainer.Refresh()
                 Application.DoEvents()
-                BitBlt(hdc, x12, y12, DocumentContainer.Width, DocumentContainer.Height, hdcDest, 0, 0, 13369376)
+                BitBlt(hdc, TileX, TileY, DocumentContainer.Width, DocumentContainer.Height, hdcDest, 0, 0, SRC)
             Next
 
-            ' For a partial last row the copy starts Height - RowRemainder12 pixels down the
+            ' For a partial last row the copy starts Height - RowRemainder pixels down the
             ' container. With 1100 and 500 that is 400.
-            If RowRemainder12 > 0 Then
-                y12 = CShort(RowOuterLoop12 * DocumentContainer.Height + RowRemainder12)
+            If RowRemainder > 0 Then
+                TileY = CShort(FullRows * DocumentContainer.Height + RowRemainder)
 
-                Docs(CurrentDoc).Top = -(y12)
+                Docs(CurrentDoc).Top = -(TileY)
                 DocumentContainer.Refresh()
                 Application.DoEvents()
-                BitBlt(hdc, x12, y12, DocumentContainer.Width, DocumentContainer.Height, hdcDest, 0, CType(DocumentContainer.Height - RowRemainder12, Int32), 13369376)
+                BitBlt(hdc, TileX, TileY, DocumentContainer.Width, DocumentContainer.Height, hdcDest, 0, CType(DocumentContainer.Height - RowRemainder, Int32), SRC)
             End If
         Next
 
-        If ColRemainder12 > 0 Then
-            x12 = CShort(ColOuterLoop12 * DocumentContainer.Width + ColRemainder12)
-            For Rowindex22 = 0 To CShort(RowOuterLoop12)
-                y12 = CShort(Rowindex22 * DocumentContainer.Height)
-                Docs(CurrentDoc).Top = -(y12)
+        If ColumnRemainder > 0 Then
+            TileX = CShort(FullColumns * DocumentContainer.Width + ColumnRemainder)
+            For Row = 0 To CShort(FullRows)
+                TileY = CShort(Row * DocumentContainer.Height)
+                Docs(CurrentDoc).Top = -(TileY)
                 DocumentContainer.Refresh()
                 Application.DoEvents()
-                BitBlt(hdc, x12, y12, DocumentContainer.Width, DocumentContainer.Height, hdcDest, CType(DocumentContainer.Width - ColRemainder12, Int32), 0, 13369376)
+                BitBlt(hdc, TileX, TileY, DocumentContainer.Width, DocumentContainer.Height, hdcDest, CType(DocumentContainer.Width - ColumnRemainder, Int32), 0, SRC)
             Next
-            If RowRemainder12 > 0 Then
-                y12 = CShort(RowOuterLoop12 * DocumentContainer.Height + RowRemainder12)
-                Docs(CurrentDoc).Top = -(y12)
+            If RowRemainder > 0 Then
+                TileY = CShort(FullRows * DocumentContainer.Height + RowRemainder)
+                Docs(CurrentDoc).Top = -(TileY)
                 DocumentContainer.Refresh()
                 Application.DoEvents()
 
-                BitBlt(hdc, x12, y12, DocumentContainer.Width, DocumentContainer.Height, hdcDest, CType(DocumentContainer.Width - ColRemainder12, Int32), CType(DocumentContainer.Height - RowRemainder12, Int32), 13369376)
+                BitBlt(hdc, TileX, TileY, DocumentContainer.Width, DocumentContainer.Height, hdcDest, CType(DocumentContainer.Width - ColumnRemainder, Int32), CType(DocumentContainer.Height - RowRemainder, Int32), SRC)
 
             End If
         End If
@@ -136,19 +132,18 @@ Partial Public Class Editor
         memIgraphic.ReleaseHdc()
 
 
-        Dim bRect13 As New RectangleF
-        bRect13 = graphic634.VisibleClipBounds
+        Dim SnapshotArea As RectangleF = SnapshotGraphics.VisibleClipBounds
         ' Both bitmaps have the document's size, so this centring offset comes out as zero.
-        Dim cp13 As New PointF(CSng(bRect13.Width / 2 - memImage.Width / 2), CSng(bRect13.Height / 2 - memImage.Height / 2))
-        graphic634.DrawImage(memImage, cp13)
-        graphic634.Dispose()
+        Dim Centre As New PointF(CSng(SnapshotArea.Width / 2 - memImage.Width / 2), CSng(SnapshotArea.Height / 2 - memImage.Height / 2))
+        SnapshotGraphics.DrawImage(memImage, Centre)
+        SnapshotGraphics.Dispose()
         memIgraphic.Dispose()
         memImage.Dispose()
         Tempgraphic.Dispose()
 
         ' DocumentToPrint is what PrintPage and the save handler read. Callers that compose a card
         ' replace it after this returns.
-        DocumentToPrint = NewBitmap12
+        DocumentToPrint = Snapshot
 
 
         Panel_ObjectCaptoin.Visible = True
@@ -160,12 +155,12 @@ Partial Public Class Editor
         Editor_Resize(sender, e)
         HorzRuler.Visible = True
         VertRuler.Visible = True
-        If Grid12 Then Docs(CurrentDoc).Grid = True
-        If snap12 Then Docs(CurrentDoc).ShowHelperStuff = True
-        Return NewBitmap12
+        If GridWasShown Then Docs(CurrentDoc).Grid = True
+        If HelpersWereShown Then Docs(CurrentDoc).ShowHelperStuff = True
+        Return Snapshot
     End Function
 
-    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveImageof.Click
+    Private Sub SaveImageof_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveImageof.Click
         UnSelectControls()
         GetSnapShot(sender, e)
 
@@ -313,12 +308,12 @@ Partial Public Class Editor
         MainformFocused = False
     End Sub
 
-    Private Sub AwesomeThing_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub Editor_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
 
 
     End Sub
 
-    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExpandLeft.Click
+    Private Sub ExpandLeft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExpandLeft.Click
 
 
     End Sub
@@ -342,7 +337,7 @@ Partial Public Class Editor
 
             ObjectList.Width = ObjectPanel.Width - 5
             ObjectListLabel.Width = ObjectPanel.Width - 5
-            Label2.Width = ObjectPanel.Width - 5
+            ObjectSettingsLabel.Width = ObjectPanel.Width - 5
             PropertyList.Width = ObjectPanel.Width - 5
 
             ObjectPanel.Refresh()
@@ -396,7 +391,7 @@ Partial Public Class Editor
 
     End Sub
 
-    Private Sub Button3_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub Text3dButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text3dButton.Click
         ' The 3D text dialog gets its own copy of the editor's font list and the document's back
         ' colour as its clear colour.
         theform = New _3dText
@@ -505,14 +500,14 @@ Partial Public Class Editor
 
     Private Sub FontSize_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FontSize.TextChanged
         If DoNotExecute Then Exit Sub
-        Dim obj12 As Object
+        Dim SelectedObject As Object
         Dim newfont As Font = Nothing
         Try
-            For Each obj12 In SelectedObjects
+            For Each SelectedObject In SelectedObjects
                 ' A size that is not a number throws here. The first failure stops the rest of the
                 ' selection from changing, and each object keeps its own font style.
-                newfont = New Font(Fonts.Text, CSng(FontSize.Text), CType(obj12.font.style, FontStyle))
-                obj12.Font = newfont
+                newfont = New Font(Fonts.Text, CSng(FontSize.Text), CType(SelectedObject.font.style, FontStyle))
+                SelectedObject.Font = newfont
             Next
         Catch
         End Try
@@ -528,26 +523,26 @@ Partial Public Class Editor
 
     End Sub
 
-    Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.Click
+    Private Sub ObjectSettingsLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ObjectSettingsLabel.Click
 
     End Sub
 
-    Private Sub Label2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Label2.Paint
-        Dim Bounds As New Rectangle(1, 1, Label2.Width - 1, Label2.Height - 1)
+    Private Sub ObjectSettingsLabel_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ObjectSettingsLabel.Paint
+        Dim Bounds As New Rectangle(1, 1, ObjectSettingsLabel.Width - 1, ObjectSettingsLabel.Height - 1)
         If ColorMode = "Black" Then
 
 
             Dim p As New Pen(Color.Lime, 2)
             e.Graphics.DrawRectangle(p, Bounds)
             ' 255 / 4 is 63.75, which converts to 64 for each channel.
-            Label2.BackColor = Color.FromArgb(255 / 4, 255 / 4, 255 / 4)
-            Label2.ForeColor = Color.Lime
+            ObjectSettingsLabel.BackColor = Color.FromArgb(255 / 4, 255 / 4, 255 / 4)
+            ObjectSettingsLabel.ForeColor = Color.Lime
         Else
             Dim p As New Pen(Color.Blue, 2)
             e.Graphics.DrawRectangle(p, Bounds)
 
-            Label2.BackColor = Color.GhostWhite
-            Label2.ForeColor = Color.Blue
+            ObjectSettingsLabel.BackColor = Color.GhostWhite
+            ObjectSettingsLabel.ForeColor = Color.Blue
         End If
     End Sub
 

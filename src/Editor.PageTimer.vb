@@ -96,7 +96,7 @@ Partial Public Class Editor
 
             ChangeViewedDocument(SelectedFilesTabName)
 
-            ComboBox1_SelectedIndexChanged(sender, e)
+            PageSetupList_SelectedIndexChanged(sender, e)
             ' Passing 0 releases the lock taken above.
             LockWindowUpdate(0)
 

@@ -99,13 +99,13 @@ Partial Public Class Editor
     End Sub
 #End Region
 #Region " ToolBox "
-    Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolBoxLabel.Click
+    Private Sub ToolBoxLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolBoxLabel.Click
     End Sub
     ''' <summary>
     ''' The drag runs inside this handler. DoEvents lets the MouseUp handler run and clear MoveTbox;
     ''' without it the loop would never end.
     ''' </summary>
-    Private Sub Label1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolBoxLabel.MouseDown
+    Private Sub ToolBoxLabel_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolBoxLabel.MouseDown
         MoveTbox = True
         Dim tStartX As Int16 = e.X
         Dim tStartY As Int16 = e.Y
@@ -118,12 +118,12 @@ Partial Public Class Editor
             ToolboxPanel.Left = Cursor.Position.X - Left - e.X
         Loop
     End Sub
-    Private Sub Label1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolBoxLabel.MouseUp
+    Private Sub ToolBoxLabel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolBoxLabel.MouseUp
         MoveTbox = False
     End Sub
 #End Region
 #Region " Object List Properties "
-    Private Sub ObjectsMoveLabel_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ObjectListLabel.MouseDown
+    Private Sub ObjectListLabel_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ObjectListLabel.MouseDown
         ' MoveTbox is shared by all three panel drags, so releasing any caption label ends
         ' whichever drag is running.
         MoveTbox = True
@@ -136,36 +136,36 @@ Partial Public Class Editor
             ObjectPanel.Left = Cursor.Position.X - Left - e.X
         Loop
     End Sub
-    Private Sub ObjectsMoveLabel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ObjectListLabel.MouseUp
+    Private Sub ObjectListLabel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ObjectListLabel.MouseUp
         MoveTbox = False
     End Sub
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+    Private Sub PageSetupList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PageSetupList.SelectedIndexChanged
         Try
             ' Index 0 and index 1 give the same 850 x 1100 page. Only SetupType differs, and the
             ' preview uses it to choose how to compile the output.
-            If ComboBox1.SelectedIndex = 0 Then ''normal
+            If PageSetupList.SelectedIndex = 0 Then ''normal
                 Docs(CurrentDoc).Width = 850
                 Docs(CurrentDoc).Height = 1100
                 Docs(CurrentDoc).SetupType = "Normal"
             End If
-            If ComboBox1.SelectedIndex = 1 Then ''Greeting Card
+            If PageSetupList.SelectedIndex = 1 Then ''Greeting Card
                 Docs(CurrentDoc).Width = 850
                 Docs(CurrentDoc).Height = 1100
                 Docs(CurrentDoc).SetupType = "GreetingCard"
             End If
-            If ComboBox1.SelectedIndex = 2 Then ''Business Card
+            If PageSetupList.SelectedIndex = 2 Then ''Business Card
                 Docs(CurrentDoc).Width = 350
                 Docs(CurrentDoc).Height = 200
                 Docs(CurrentDoc).SetupType = "BusinessCard"
             End If
             ' Indexes 3 and 4 both give an 1100 x 850 page. Index 3 keeps SetupType "Normal", so
             ' only index 4 is compiled as a tri-fold.
-            If ComboBox1.SelectedIndex = 3 Then ''horizontall
+            If PageSetupList.SelectedIndex = 3 Then ''horizontall
                 Docs(CurrentDoc).Width = 1100
                 Docs(CurrentDoc).Height = 850
                 Docs(CurrentDoc).SetupType = "Normal"
             End If
-            If ComboBox1.SelectedIndex = 4 Then ''horizontall
+            If PageSetupList.SelectedIndex = 4 Then ''horizontall
                 Docs(CurrentDoc).Width = 1100
                 Docs(CurrentDoc).Height = 850
                 Docs(CurrentDoc).SetupType = "TriFold"
@@ -180,7 +180,7 @@ Partial Public Class Editor
     End Sub
     Private Sub Zorder2_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Zorder2.CellContentClick
     End Sub
-    Private Sub Button4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OutPutPreview.Click
+    Private Sub OutPutPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OutPutPreview.Click
         ' The selection is cleared before the snapshot is taken.
         UnSelectControls()
         ' SetupType chooses the output path. Business and greeting cards are compiled from the
@@ -231,7 +231,7 @@ Partial Public Class Editor
     End Sub
 #End Region
 #Region " Color Setters "
-    Private Sub PictureBox2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
+    Private Sub ColorSchemePicture_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorSchemePicture.Click
         ' "White" becomes "Black", and any other value becomes "White". The first click from the
         ' unset state gives White, and "Black" returns to White through Case Else.
         Select Case (ColorMode)

@@ -321,7 +321,7 @@ Partial Public Class Editor
 
         updateblits1 = True
 
-        ComboBox1_SelectedIndexChanged(sender, e)
+        PageSetupList_SelectedIndexChanged(sender, e)
 
         LockWindowUpdate(0)
 

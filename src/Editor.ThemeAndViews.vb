@@ -23,12 +23,12 @@ Sub SetColorScheme(ByVal Mode As String)
         Command_Print.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/PRINT.bmp")
 
         MakeSameSize.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/samesize.bmp")
-        CheckBox1.ForeColor = Color.White
+        ViewGridCheckBox.ForeColor = Color.White
 
         SaveImageof.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/SAVEIMAGE.bmp")
 
-        ComboBox1.ForeColor = Color.Lime
-        ComboBox1.BackColor = Color.Black
+        PageSetupList.ForeColor = Color.Lime
+        PageSetupList.BackColor = Color.Black
 
         MoreColorsLink.LinkColor = Color.Yellow
         MoreColorsLink.BackColor = Color.Black
@@ -83,18 +83,18 @@ Sub SetColorScheme(ByVal Mode As String)
         ControlText.ForeColor = Color.Lime
         ControlText.BackColor = Color.FromArgb(0, 64, 0)
         FontBackColor.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/fontbackcolor.jpg")
-        Button5.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/Black/coolertext.bmp")
-        Button3.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/Black/3dtext.bmp")
-        Button5.FlatAppearance.BorderColor = Color.White
-        Button3.FlatAppearance.BorderColor = Color.White
-        Button2.FlatAppearance.BorderColor = Color.White
+        ArtTextButton.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/Black/coolertext.bmp")
+        Text3dButton.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/Black/3dtext.bmp")
+        ArtTextButton.FlatAppearance.BorderColor = Color.White
+        Text3dButton.FlatAppearance.BorderColor = Color.White
+        PictureButton.FlatAppearance.BorderColor = Color.White
         SetTransparentLink.LinkColor = Color.Yellow
         PageSizeLabel.ForeColor = Color.Lime
 
-        Button1.FlatAppearance.BorderColor = Color.White
-        Button1.ForeColor = Color.Green
-        Button6.FlatAppearance.BorderColor = Color.White
-        Button6.ForeColor = Color.Green
+        TextButton.FlatAppearance.BorderColor = Color.White
+        TextButton.ForeColor = Color.Green
+        DrawLineButton.FlatAppearance.BorderColor = Color.White
+        DrawLineButton.ForeColor = Color.Green
 
         RevertImage.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/RevertImage.bmp")
         AlignLeftButton.Image = Image.FromFile(Application.StartupPath & "/Themes/Black/alignleft.bmp")
@@ -119,9 +119,9 @@ Sub SetColorScheme(ByVal Mode As String)
 
         MakeSameSize.Image = Image.FromFile(Application.StartupPath & "/Themes/White/samesize.bmp")
 
-        ComboBox1.ForeColor = Color.Blue
-        ComboBox1.BackColor = Color.White
-        CheckBox1.ForeColor = Color.Blue
+        PageSetupList.ForeColor = Color.Blue
+        PageSetupList.BackColor = Color.White
+        ViewGridCheckBox.ForeColor = Color.Blue
 
         MoreColorsLink.LinkColor = Color.Blue
         MoreColorsLink.BackColor = Color.White
@@ -174,15 +174,15 @@ Sub SetColorScheme(ByVal Mode As String)
         ControlText.BackColor = Color.White
         FontBackColor.Image = Image.FromFile(Application.StartupPath & "/Themes/White/fontbackcolor.bmp")
 
-        Button5.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/White/coolertext.bmp")
-        Button3.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/White/3dtext.bmp")
-        Button5.FlatAppearance.BorderColor = Color.Black
-        Button3.FlatAppearance.BorderColor = Color.Black
-        Button2.FlatAppearance.BorderColor = Color.Black
-        Button1.ForeColor = Color.Black
-        Button1.FlatAppearance.BorderColor = Color.Black
-        Button6.ForeColor = Color.Black
-        Button6.FlatAppearance.BorderColor = Color.Black
+        ArtTextButton.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/White/coolertext.bmp")
+        Text3dButton.BackgroundImage = Image.FromFile(Application.StartupPath & "/Themes/White/3dtext.bmp")
+        ArtTextButton.FlatAppearance.BorderColor = Color.Black
+        Text3dButton.FlatAppearance.BorderColor = Color.Black
+        PictureButton.FlatAppearance.BorderColor = Color.Black
+        TextButton.ForeColor = Color.Black
+        TextButton.FlatAppearance.BorderColor = Color.Black
+        DrawLineButton.ForeColor = Color.Black
+        DrawLineButton.FlatAppearance.BorderColor = Color.Black
 
 
         ColorPaleteLabel.ForeColor = Color.White
@@ -298,23 +298,23 @@ Private Sub ChangeViewedDocument(ByVal DocumentName As String)
         ' exact size: 850 x 1100 gives Normal 0 or GreetingCard 1, and 1100 x 850 gives Normal 3
         ' or TriFold 4. Any other combination leaves the previous selection in place.
         If Docs(CurrentDoc).SetupType = "BusinessCard" Then
-            ComboBox1.SelectedIndex = 2
+            PageSetupList.SelectedIndex = 2
         End If
 
         If Docs(CurrentDoc).Width = 850 And Docs(CurrentDoc).Height = 1100 Then
             If Docs(CurrentDoc).SetupType = "Normal" Then
-                ComboBox1.SelectedIndex = 0
+                PageSetupList.SelectedIndex = 0
             End If
             If Docs(CurrentDoc).SetupType = "GreetingCard" Then
-                ComboBox1.SelectedIndex = 1
+                PageSetupList.SelectedIndex = 1
             End If
         End If
         If Docs(CurrentDoc).Width = 1100 And Docs(CurrentDoc).Height = 850 Then
             If Docs(CurrentDoc).SetupType = "Normal" Then
-                ComboBox1.SelectedIndex = 3
+                PageSetupList.SelectedIndex = 3
             End If
             If Docs(CurrentDoc).SetupType = "TriFold" Then
-                ComboBox1.SelectedIndex = 4
+                PageSetupList.SelectedIndex = 4
             End If
         End If
 
@@ -331,7 +331,7 @@ Private Sub ChangeViewedDocument(ByVal DocumentName As String)
 
     ' This line is outside the Try, so the grid checkbox follows the current document even when a
     ' step above failed and the rest of the refresh was skipped.
-    CheckBox1.Checked = Docs(CurrentDoc).Grid
+    ViewGridCheckBox.Checked = Docs(CurrentDoc).Grid
 
 End Sub
 

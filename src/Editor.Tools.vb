@@ -7,7 +7,7 @@ Partial Public Class Editor
     ''' Toggles between "Normal" and "FullScreen"; any other ViewMode value is left as it is. The
     ''' resize still runs either way.
     ''' </summary>
-    Private Sub Button4_Click_3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub FullScreenButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FullScreenButton.Click
         Select Case ViewMode
             Case "Normal"
                 ViewMode = "FullScreen"
@@ -55,7 +55,7 @@ Partial Public Class Editor
     ''' Drags the palette panel until MouseUp clears MoveTbox. DoEvents keeps messages flowing so
     ''' that MouseUp can arrive.
     ''' </summary>
-    Private Sub Label1_MouseDown1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ColorPaleteLabel.MouseDown
+    Private Sub ColorPaleteLabel_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ColorPaleteLabel.MouseDown
 
         ColorPaletPanel.BringToFront()
         MoveTbox = True
@@ -73,7 +73,7 @@ Partial Public Class Editor
         Loop
     End Sub
 
-    Private Sub Label1_MouseUp1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ColorPaleteLabel.MouseUp
+    Private Sub ColorPaleteLabel_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ColorPaleteLabel.MouseUp
         MoveTbox = False
     End Sub
 
@@ -92,7 +92,7 @@ Partial Public Class Editor
     ''' Applies to every selected object. ColorDestination must match one of these strings exactly,
     ''' or nothing changes.
     ''' </summary>
-    Private Sub LinkLabel2_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles SetTransparentLink.LinkClicked
+    Private Sub SetTransparentLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles SetTransparentLink.LinkClicked
 
 
         For Each o In SelectedObjects
@@ -129,7 +129,7 @@ Partial Public Class Editor
         Objectlist_SelectedIndexChanged(sender, e)
 
     End Sub
-    Private Sub PictureBox1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
+    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
         SelectedColor.BackColor = PictureBox1.BackColor
         Try
             SetColor()
@@ -156,7 +156,7 @@ Partial Public Class Editor
 
     End Sub
 
-    Private Sub PictureBox3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox3.Click
+    Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox3.Click
         SelectedColor.BackColor = PictureBox3.BackColor
         Try
             SetColor()
@@ -327,7 +327,7 @@ Partial Public Class Editor
 
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles MoreColorsLink.LinkClicked
+    Private Sub MoreColorsLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles MoreColorsLink.LinkClicked
         If colors.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         SelectedColor.BackColor = colors.Color
         Try
@@ -420,7 +420,7 @@ Partial Public Class Editor
     ''' Acts as a toggle on cancel. When cancel is False, this click ends line mode. When it is
     ''' True, the click starts drawing a new line.
     ''' </summary>
-    Private Sub Button6_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+    Private Sub DrawLineButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DrawLineButton.Click
 
         Dim background As Bitmap
         If cancel = False Then
@@ -576,8 +576,8 @@ Partial Public Class Editor
     ''' <summary>
     ''' Both the form and the page are refreshed so the grid appears or disappears at once.
     ''' </summary>
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
-        If CheckBox1.Checked = True Then
+    Private Sub ViewGridCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewGridCheckBox.CheckedChanged
+        If ViewGridCheckBox.Checked = True Then
             Docs(CurrentDoc).Grid = True
 
         Else

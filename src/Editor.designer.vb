@@ -28,9 +28,9 @@ Partial Class Editor
         Me.Value = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ObjectListLabel = New System.Windows.Forms.Label()
         Me.ObjectList = New System.Windows.Forms.ListBox()
-        Me.Label2 = New System.Windows.Forms.Label()
+        Me.ObjectSettingsLabel = New System.Windows.Forms.Label()
         Me.EditorPanel = New System.Windows.Forms.Panel()
-        Me.Button4 = New System.Windows.Forms.Button()
+        Me.FullScreenButton = New System.Windows.Forms.Button()
         Me.VScrollBar1 = New System.Windows.Forms.VScrollBar()
         Me.HScrollBar1 = New System.Windows.Forms.HScrollBar()
         Me.VertRuler = New System.Windows.Forms.PictureBox()
@@ -49,7 +49,7 @@ Partial Class Editor
         Me.UndoMovesGroup = New System.Windows.Forms.Panel()
         Me.RedoMoves = New System.Windows.Forms.Label()
         Me.UndoMoves = New System.Windows.Forms.Label()
-        Me.CheckBox1 = New System.Windows.Forms.CheckBox()
+        Me.ViewGridCheckBox = New System.Windows.Forms.CheckBox()
         Me.OutPutPreview = New System.Windows.Forms.Button()
         Me.Link_Help = New System.Windows.Forms.LinkLabel()
         Me.SaveImageof = New System.Windows.Forms.PictureBox()
@@ -57,9 +57,9 @@ Partial Class Editor
         Me.Command_Print = New System.Windows.Forms.PictureBox()
         Me.Command_Save = New System.Windows.Forms.PictureBox()
         Me.Command_Open = New System.Windows.Forms.PictureBox()
-        Me.ComboBox1 = New System.Windows.Forms.ComboBox()
+        Me.PageSetupList = New System.Windows.Forms.ComboBox()
         Me.PageSizeLabel = New System.Windows.Forms.Label()
-        Me.PictureBox2 = New System.Windows.Forms.PictureBox()
+        Me.ColorSchemePicture = New System.Windows.Forms.PictureBox()
         Me.HiddenPictures = New System.Windows.Forms.Panel()
         Me.im3 = New System.Windows.Forms.PictureBox()
         Me.IM1 = New System.Windows.Forms.PictureBox()
@@ -74,17 +74,17 @@ Partial Class Editor
         Me.OpenFilesContainer = New System.Windows.Forms.Panel()
         Me.CloseDocumentButton = New System.Windows.Forms.PictureBox()
         Me.ToolboxPanel = New System.Windows.Forms.Panel()
-        Me.Button6 = New System.Windows.Forms.Button()
+        Me.DrawLineButton = New System.Windows.Forms.Button()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.DocHeight = New System.Windows.Forms.TextBox()
-        Me.Button3 = New System.Windows.Forms.Button()
+        Me.Text3dButton = New System.Windows.Forms.Button()
         Me.ToolBoxLabel = New System.Windows.Forms.Label()
-        Me.Button5 = New System.Windows.Forms.Button()
+        Me.ArtTextButton = New System.Windows.Forms.Button()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.DocWidth = New System.Windows.Forms.TextBox()
-        Me.Button2 = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.PictureButton = New System.Windows.Forms.Button()
+        Me.TextButton = New System.Windows.Forms.Button()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.PrintDialog1 = New System.Windows.Forms.PrintDialog()
@@ -192,7 +192,7 @@ Partial Class Editor
         CType(Me.Command_Print, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Command_Save, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Command_Open, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ColorSchemePicture, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.HiddenPictures.SuspendLayout()
         CType(Me.im3, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.IM1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -266,7 +266,7 @@ Partial Class Editor
         Me.ObjectPanel.Controls.Add(Me.PropertyList)
         Me.ObjectPanel.Controls.Add(Me.ObjectListLabel)
         Me.ObjectPanel.Controls.Add(Me.ObjectList)
-        Me.ObjectPanel.Controls.Add(Me.Label2)
+        Me.ObjectPanel.Controls.Add(Me.ObjectSettingsLabel)
         Me.ObjectPanel.Location = New System.Drawing.Point(836, 171)
         Me.ObjectPanel.Name = "ObjectPanel"
         Me.ObjectPanel.Size = New System.Drawing.Size(167, 594)
@@ -367,22 +367,22 @@ Partial Class Editor
         Me.ObjectList.TabIndex = 3
         Me.ObjectList.TabStop = False
         '
-        'Label2
+        'ObjectSettingsLabel
         '
-        Me.Label2.BackColor = System.Drawing.Color.Black
-        Me.Label2.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label2.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.Label2.Location = New System.Drawing.Point(1, 243)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(163, 19)
-        Me.Label2.TabIndex = 16
-        Me.Label2.Text = "Object Settings"
-        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.ObjectSettingsLabel.BackColor = System.Drawing.Color.Black
+        Me.ObjectSettingsLabel.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ObjectSettingsLabel.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.ObjectSettingsLabel.Location = New System.Drawing.Point(1, 243)
+        Me.ObjectSettingsLabel.Name = "ObjectSettingsLabel"
+        Me.ObjectSettingsLabel.Size = New System.Drawing.Size(163, 19)
+        Me.ObjectSettingsLabel.TabIndex = 16
+        Me.ObjectSettingsLabel.Text = "Object Settings"
+        Me.ObjectSettingsLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'EditorPanel
         '
         Me.EditorPanel.BackColor = System.Drawing.Color.DimGray
-        Me.EditorPanel.Controls.Add(Me.Button4)
+        Me.EditorPanel.Controls.Add(Me.FullScreenButton)
         Me.EditorPanel.Controls.Add(Me.VScrollBar1)
         Me.EditorPanel.Controls.Add(Me.HScrollBar1)
         Me.EditorPanel.Controls.Add(Me.VertRuler)
@@ -393,17 +393,17 @@ Partial Class Editor
         Me.EditorPanel.Size = New System.Drawing.Size(683, 632)
         Me.EditorPanel.TabIndex = 50
         '
-        'Button4
+        'FullScreenButton
         '
-        Me.Button4.BackColor = System.Drawing.Color.FromArgb(CType(CType(30, Byte), Integer), CType(CType(62, Byte), Integer), CType(CType(240, Byte), Integer))
-        Me.Button4.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button4.Location = New System.Drawing.Point(1, 0)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(18, 15)
-        Me.Button4.TabIndex = 26
-        Me.Button4.Text = "F"
-        Me.ToolTip1.SetToolTip(Me.Button4, "Maximize/Normalize Page Area")
-        Me.Button4.UseVisualStyleBackColor = False
+        Me.FullScreenButton.BackColor = System.Drawing.Color.FromArgb(CType(CType(30, Byte), Integer), CType(CType(62, Byte), Integer), CType(CType(240, Byte), Integer))
+        Me.FullScreenButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.FullScreenButton.Location = New System.Drawing.Point(1, 0)
+        Me.FullScreenButton.Name = "FullScreenButton"
+        Me.FullScreenButton.Size = New System.Drawing.Size(18, 15)
+        Me.FullScreenButton.TabIndex = 26
+        Me.FullScreenButton.Text = "F"
+        Me.ToolTip1.SetToolTip(Me.FullScreenButton, "Maximize/Normalize Page Area")
+        Me.FullScreenButton.UseVisualStyleBackColor = False
         '
         'VScrollBar1
         '
@@ -570,7 +570,7 @@ Partial Class Editor
         '
         Me.Panel2.BackColor = System.Drawing.Color.Transparent
         Me.Panel2.Controls.Add(Me.UndoMovesGroup)
-        Me.Panel2.Controls.Add(Me.CheckBox1)
+        Me.Panel2.Controls.Add(Me.ViewGridCheckBox)
         Me.Panel2.Controls.Add(Me.OutPutPreview)
         Me.Panel2.Controls.Add(Me.Link_Help)
         Me.Panel2.Controls.Add(Me.SaveImageof)
@@ -578,9 +578,9 @@ Partial Class Editor
         Me.Panel2.Controls.Add(Me.Command_Print)
         Me.Panel2.Controls.Add(Me.Command_Save)
         Me.Panel2.Controls.Add(Me.Command_Open)
-        Me.Panel2.Controls.Add(Me.ComboBox1)
+        Me.Panel2.Controls.Add(Me.PageSetupList)
         Me.Panel2.Controls.Add(Me.PageSizeLabel)
-        Me.Panel2.Controls.Add(Me.PictureBox2)
+        Me.Panel2.Controls.Add(Me.ColorSchemePicture)
         Me.Panel2.Location = New System.Drawing.Point(4, 17)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(631, 29)
@@ -612,16 +612,16 @@ Partial Class Editor
         Me.UndoMoves.TabIndex = 0
         Me.ToolTip1.SetToolTip(Me.UndoMoves, "Undo Move")
         '
-        'CheckBox1
+        'ViewGridCheckBox
         '
-        Me.CheckBox1.AutoSize = True
-        Me.CheckBox1.Location = New System.Drawing.Point(530, 7)
-        Me.CheckBox1.Name = "CheckBox1"
-        Me.CheckBox1.Size = New System.Drawing.Size(71, 17)
-        Me.CheckBox1.TabIndex = 55
-        Me.CheckBox1.TabStop = False
-        Me.CheckBox1.Text = "View Grid"
-        Me.CheckBox1.UseVisualStyleBackColor = True
+        Me.ViewGridCheckBox.AutoSize = True
+        Me.ViewGridCheckBox.Location = New System.Drawing.Point(530, 7)
+        Me.ViewGridCheckBox.Name = "ViewGridCheckBox"
+        Me.ViewGridCheckBox.Size = New System.Drawing.Size(71, 17)
+        Me.ViewGridCheckBox.TabIndex = 55
+        Me.ViewGridCheckBox.TabStop = False
+        Me.ViewGridCheckBox.Text = "View Grid"
+        Me.ViewGridCheckBox.UseVisualStyleBackColor = True
         '
         'OutPutPreview
         '
@@ -701,18 +701,18 @@ Partial Class Editor
         Me.Command_Open.TabStop = False
         Me.ToolTip1.SetToolTip(Me.Command_Open, "Open An Exisiting Document")
         '
-        'ComboBox1
+        'PageSetupList
         '
-        Me.ComboBox1.BackColor = System.Drawing.Color.Black
-        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboBox1.ForeColor = System.Drawing.Color.Lime
-        Me.ComboBox1.FormattingEnabled = True
-        Me.ComboBox1.Items.AddRange(New Object() {"8.5"" X 11"" (Portrait)", "8.5"" x 11"" (Greeting Card)", "8.5"" x 11"" (Business Card)", "11"" X 8.5"" (Land Scape)", "11"" X 8.5"" (Tri-Fold)"})
-        Me.ComboBox1.Location = New System.Drawing.Point(209, 4)
-        Me.ComboBox1.Name = "ComboBox1"
-        Me.ComboBox1.Size = New System.Drawing.Size(146, 21)
-        Me.ComboBox1.TabIndex = 12
-        Me.ComboBox1.TabStop = False
+        Me.PageSetupList.BackColor = System.Drawing.Color.Black
+        Me.PageSetupList.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.PageSetupList.ForeColor = System.Drawing.Color.Lime
+        Me.PageSetupList.FormattingEnabled = True
+        Me.PageSetupList.Items.AddRange(New Object() {"8.5"" X 11"" (Portrait)", "8.5"" x 11"" (Greeting Card)", "8.5"" x 11"" (Business Card)", "11"" X 8.5"" (Land Scape)", "11"" X 8.5"" (Tri-Fold)"})
+        Me.PageSetupList.Location = New System.Drawing.Point(209, 4)
+        Me.PageSetupList.Name = "PageSetupList"
+        Me.PageSetupList.Size = New System.Drawing.Size(146, 21)
+        Me.PageSetupList.TabIndex = 12
+        Me.PageSetupList.TabStop = False
         '
         'PageSizeLabel
         '
@@ -726,17 +726,17 @@ Partial Class Editor
         Me.PageSizeLabel.Text = "Page Setup:"
         Me.PageSizeLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'PictureBox2
+        'ColorSchemePicture
         '
-        Me.PictureBox2.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
-        Me.PictureBox2.Image = My.Resources.Resources.nightday3
-        Me.PictureBox2.Location = New System.Drawing.Point(112, 1)
-        Me.PictureBox2.Name = "PictureBox2"
-        Me.PictureBox2.Size = New System.Drawing.Size(30, 28)
-        Me.PictureBox2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
-        Me.PictureBox2.TabIndex = 54
-        Me.PictureBox2.TabStop = False
-        Me.ToolTip1.SetToolTip(Me.PictureBox2, "Change The Color Scheme")
+        Me.ColorSchemePicture.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.ColorSchemePicture.Image = My.Resources.Resources.nightday3
+        Me.ColorSchemePicture.Location = New System.Drawing.Point(112, 1)
+        Me.ColorSchemePicture.Name = "ColorSchemePicture"
+        Me.ColorSchemePicture.Size = New System.Drawing.Size(30, 28)
+        Me.ColorSchemePicture.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.ColorSchemePicture.TabIndex = 54
+        Me.ColorSchemePicture.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.ColorSchemePicture, "Change The Color Scheme")
         '
         'HiddenPictures
         '
@@ -891,17 +891,17 @@ Partial Class Editor
         '
         'ToolboxPanel
         '
-        Me.ToolboxPanel.Controls.Add(Me.Button6)
+        Me.ToolboxPanel.Controls.Add(Me.DrawLineButton)
         Me.ToolboxPanel.Controls.Add(Me.Panel1)
         Me.ToolboxPanel.Controls.Add(Me.DocHeight)
-        Me.ToolboxPanel.Controls.Add(Me.Button3)
+        Me.ToolboxPanel.Controls.Add(Me.Text3dButton)
         Me.ToolboxPanel.Controls.Add(Me.ToolBoxLabel)
-        Me.ToolboxPanel.Controls.Add(Me.Button5)
+        Me.ToolboxPanel.Controls.Add(Me.ArtTextButton)
         Me.ToolboxPanel.Controls.Add(Me.Label3)
         Me.ToolboxPanel.Controls.Add(Me.DocWidth)
-        Me.ToolboxPanel.Controls.Add(Me.Button2)
+        Me.ToolboxPanel.Controls.Add(Me.PictureButton)
         Me.ToolboxPanel.Controls.Add(Me.HiddenPictures)
-        Me.ToolboxPanel.Controls.Add(Me.Button1)
+        Me.ToolboxPanel.Controls.Add(Me.TextButton)
         Me.ToolboxPanel.Controls.Add(Me.Label4)
         Me.ToolboxPanel.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.ToolboxPanel.Location = New System.Drawing.Point(3, 161)
@@ -909,22 +909,22 @@ Partial Class Editor
         Me.ToolboxPanel.Size = New System.Drawing.Size(143, 505)
         Me.ToolboxPanel.TabIndex = 49
         '
-        'Button6
+        'DrawLineButton
         '
-        Me.Button6.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
-        Me.Button6.FlatAppearance.BorderColor = System.Drawing.Color.White
-        Me.Button6.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.Button6.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Yellow
-        Me.Button6.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button6.Font = New System.Drawing.Font("Arial Black", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button6.ForeColor = System.Drawing.Color.White
-        Me.Button6.Location = New System.Drawing.Point(4, 459)
-        Me.Button6.Name = "Button6"
-        Me.Button6.Size = New System.Drawing.Size(135, 39)
-        Me.Button6.TabIndex = 32
-        Me.Button6.TabStop = False
-        Me.Button6.Text = "Draw Line"
-        Me.Button6.UseVisualStyleBackColor = True
+        Me.DrawLineButton.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.DrawLineButton.FlatAppearance.BorderColor = System.Drawing.Color.White
+        Me.DrawLineButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.DrawLineButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Yellow
+        Me.DrawLineButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.DrawLineButton.Font = New System.Drawing.Font("Arial Black", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DrawLineButton.ForeColor = System.Drawing.Color.White
+        Me.DrawLineButton.Location = New System.Drawing.Point(4, 459)
+        Me.DrawLineButton.Name = "DrawLineButton"
+        Me.DrawLineButton.Size = New System.Drawing.Size(135, 39)
+        Me.DrawLineButton.TabIndex = 32
+        Me.DrawLineButton.TabStop = False
+        Me.DrawLineButton.Text = "Draw Line"
+        Me.DrawLineButton.UseVisualStyleBackColor = True
         '
         'Panel1
         '
@@ -956,21 +956,21 @@ Partial Class Editor
         Me.DocHeight.TabIndex = 4
         Me.DocHeight.Visible = False
         '
-        'Button3
+        'Text3dButton
         '
-        Me.Button3.BackgroundImage = My.Resources.Resources._3dtext
-        Me.Button3.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
-        Me.Button3.FlatAppearance.BorderColor = System.Drawing.Color.White
-        Me.Button3.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.Button3.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Yellow
-        Me.Button3.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button3.ForeColor = System.Drawing.Color.Black
-        Me.Button3.Location = New System.Drawing.Point(4, 176)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(135, 122)
-        Me.Button3.TabIndex = 30
-        Me.Button3.TabStop = False
-        Me.Button3.UseVisualStyleBackColor = True
+        Me.Text3dButton.BackgroundImage = My.Resources.Resources._3dtext
+        Me.Text3dButton.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Text3dButton.FlatAppearance.BorderColor = System.Drawing.Color.White
+        Me.Text3dButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.Text3dButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Yellow
+        Me.Text3dButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Text3dButton.ForeColor = System.Drawing.Color.Black
+        Me.Text3dButton.Location = New System.Drawing.Point(4, 176)
+        Me.Text3dButton.Name = "Text3dButton"
+        Me.Text3dButton.Size = New System.Drawing.Size(135, 122)
+        Me.Text3dButton.TabIndex = 30
+        Me.Text3dButton.TabStop = False
+        Me.Text3dButton.UseVisualStyleBackColor = True
         '
         'ToolBoxLabel
         '
@@ -984,21 +984,21 @@ Partial Class Editor
         Me.ToolBoxLabel.Text = "Tool Box"
         Me.ToolBoxLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'Button5
+        'ArtTextButton
         '
-        Me.Button5.BackgroundImage = My.Resources.Resources.coolertext
-        Me.Button5.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
-        Me.Button5.FlatAppearance.BorderColor = System.Drawing.Color.White
-        Me.Button5.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.Button5.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Yellow
-        Me.Button5.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button5.ForeColor = System.Drawing.Color.Black
-        Me.Button5.Location = New System.Drawing.Point(4, 79)
-        Me.Button5.Name = "Button5"
-        Me.Button5.Size = New System.Drawing.Size(135, 94)
-        Me.Button5.TabIndex = 17
-        Me.Button5.TabStop = False
-        Me.Button5.UseVisualStyleBackColor = True
+        Me.ArtTextButton.BackgroundImage = My.Resources.Resources.coolertext
+        Me.ArtTextButton.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.ArtTextButton.FlatAppearance.BorderColor = System.Drawing.Color.White
+        Me.ArtTextButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.ArtTextButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Yellow
+        Me.ArtTextButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.ArtTextButton.ForeColor = System.Drawing.Color.Black
+        Me.ArtTextButton.Location = New System.Drawing.Point(4, 79)
+        Me.ArtTextButton.Name = "ArtTextButton"
+        Me.ArtTextButton.Size = New System.Drawing.Size(135, 94)
+        Me.ArtTextButton.TabIndex = 17
+        Me.ArtTextButton.TabStop = False
+        Me.ArtTextButton.UseVisualStyleBackColor = True
         '
         'Label3
         '
@@ -1022,37 +1022,37 @@ Partial Class Editor
         Me.DocWidth.TabIndex = 5
         Me.DocWidth.Visible = False
         '
-        'Button2
+        'PictureButton
         '
-        Me.Button2.BackgroundImage = My.Resources.Resources.picture_button_back
-        Me.Button2.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
-        Me.Button2.FlatAppearance.BorderColor = System.Drawing.Color.White
-        Me.Button2.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.Button2.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Yellow
-        Me.Button2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button2.Font = New System.Drawing.Font("Arial Black", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button2.ForeColor = System.Drawing.Color.White
-        Me.Button2.Location = New System.Drawing.Point(4, 302)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(135, 156)
-        Me.Button2.TabIndex = 7
-        Me.Button2.TabStop = False
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.PictureButton.BackgroundImage = My.Resources.Resources.picture_button_back
+        Me.PictureButton.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.PictureButton.FlatAppearance.BorderColor = System.Drawing.Color.White
+        Me.PictureButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.PictureButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Yellow
+        Me.PictureButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.PictureButton.Font = New System.Drawing.Font("Arial Black", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PictureButton.ForeColor = System.Drawing.Color.White
+        Me.PictureButton.Location = New System.Drawing.Point(4, 302)
+        Me.PictureButton.Name = "PictureButton"
+        Me.PictureButton.Size = New System.Drawing.Size(135, 156)
+        Me.PictureButton.TabIndex = 7
+        Me.PictureButton.TabStop = False
+        Me.PictureButton.UseVisualStyleBackColor = True
         '
-        'Button1
+        'TextButton
         '
-        Me.Button1.FlatAppearance.BorderColor = System.Drawing.Color.White
-        Me.Button1.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.Button1.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Yellow
-        Me.Button1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button1.ForeColor = System.Drawing.Color.White
-        Me.Button1.Location = New System.Drawing.Point(4, 28)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(135, 50)
-        Me.Button1.TabIndex = 1
-        Me.Button1.TabStop = False
-        Me.Button1.Text = "Just Text"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.TextButton.FlatAppearance.BorderColor = System.Drawing.Color.White
+        Me.TextButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.TextButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Yellow
+        Me.TextButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TextButton.ForeColor = System.Drawing.Color.White
+        Me.TextButton.Location = New System.Drawing.Point(4, 28)
+        Me.TextButton.Name = "TextButton"
+        Me.TextButton.Size = New System.Drawing.Size(135, 50)
+        Me.TextButton.TabIndex = 1
+        Me.TextButton.TabStop = False
+        Me.TextButton.Text = "Just Text"
+        Me.TextButton.UseVisualStyleBackColor = True
         '
         'Label4
         '
@@ -1822,7 +1822,7 @@ Partial Class Editor
         CType(Me.Command_Print, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.Command_Save, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.Command_Open, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ColorSchemePicture, System.ComponentModel.ISupportInitialize).EndInit()
         Me.HiddenPictures.ResumeLayout(False)
         CType(Me.im3, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.IM1, System.ComponentModel.ISupportInitialize).EndInit()

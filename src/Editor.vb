@@ -32,7 +32,7 @@ Partial Public Class Editor
     Friend WithEvents ExpandLeft As System.Windows.Forms.PictureBox
     Friend WithEvents PropertyList As System.Windows.Forms.DataGridView
     Friend WithEvents ObjectListLabel As System.Windows.Forms.Label
-    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ObjectSettingsLabel As System.Windows.Forms.Label
     Friend WithEvents EditorPanel As System.Windows.Forms.Panel
     Friend WithEvents VScrollBar1 As System.Windows.Forms.VScrollBar
     Friend WithEvents HorzRuler As System.Windows.Forms.PictureBox
@@ -63,11 +63,11 @@ Partial Public Class Editor
     Friend WithEvents OpenFilesContainer As System.Windows.Forms.Panel
     Friend WithEvents CloseDocumentButton As System.Windows.Forms.PictureBox
     Friend WithEvents ToolboxPanel As System.Windows.Forms.Panel
-    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Text3dButton As System.Windows.Forms.Button
     Friend WithEvents ToolBoxLabel As System.Windows.Forms.Label
-    Friend WithEvents Button5 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents ArtTextButton As System.Windows.Forms.Button
+    Friend WithEvents PictureButton As System.Windows.Forms.Button
+    Friend WithEvents TextButton As System.Windows.Forms.Button
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
     Friend WithEvents Menu_RightClick As System.Windows.Forms.ContextMenuStrip
@@ -114,10 +114,10 @@ Partial Public Class Editor
     Friend WithEvents RotateDown As System.Windows.Forms.PictureBox
     Friend WithEvents RotateUp As System.Windows.Forms.PictureBox
     Friend WithEvents EditorToolBar As System.Windows.Forms.Panel
-    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents PageSetupList As System.Windows.Forms.ComboBox
     Friend WithEvents AlignTops As System.Windows.Forms.Label
     Friend WithEvents AlignBottoms As System.Windows.Forms.Label
-    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents ViewGridCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents VertMaker2 As System.Windows.Forms.PictureBox
     Friend WithEvents HorzMarker2 As System.Windows.Forms.PictureBox
     Friend WithEvents MakeSameSize As System.Windows.Forms.Label

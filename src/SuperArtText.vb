@@ -130,7 +130,7 @@ Public Class SuperArtText
     ''' Holding Ctrl makes the next mouse-down add this control to the group instead of selecting it
     ''' alone. Delete only marks the control.
     ''' </summary>
-    Private Sub KeyD(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles Me.PreviewKeyDown
+    Private Sub SuperArtText_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles Me.PreviewKeyDown
         'Check for the 'Ctrl' key being pressed.
         If e.KeyCode = Keys.ControlKey Then
             ControlDown = True

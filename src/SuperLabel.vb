@@ -247,12 +247,12 @@ Public Class SuperLabel
             Case MouseButtons.Left
                 'Check if we are creating a new object
                 If Me.Cursor <> Cursors.Arrow Then
-                    Dim Origy As Integer = Me.Top
-                    Dim origx2 As Integer = Me.Height
-                    Dim origx As Integer = Me.Left
-                    Dim origx22 As Integer = Me.Width
-                    Dim ipx2 As Integer = Cursor.Position.X
-                    Dim ipY2 As Integer = Cursor.Position.Y
+                    Dim OldTop As Integer = Me.Top
+                    Dim OldHeight As Integer = Me.Height
+                    Dim OldLeft As Integer = Me.Left
+                    Dim OldWidth As Integer = Me.Width
+                    Dim StartX As Integer = Cursor.Position.X
+                    Dim StartY As Integer = Cursor.Position.Y
                     Dim newsize As Integer
                     MoveItem = True
                     ' Each edge case keeps the opposite edge still. For "Top", with Top 100,
@@ -265,8 +265,8 @@ Public Class SuperLabel
                                 ' newsize starts at 0 and then holds the last cursor coordinate,
                                 ' so nothing is redrawn while the cursor stays put.
                                 If Cursor.Position.Y <> newsize Then
-                                    Me.Top = Origy - (ipY2 - Cursor.Position.Y)
-                                    Me.Height = (origx2 + ipY2) - Cursor.Position.Y
+                                    Me.Top = OldTop - (StartY - Cursor.Position.Y)
+                                    Me.Height = (OldHeight + StartY) - Cursor.Position.Y
                                     newsize = Cursor.Position.Y
                                     ' Width and height are never left below 10 pixels.
                                     If Me.Height < 10 Then Me.Height = 10
@@ -275,15 +275,15 @@ Public Class SuperLabel
                         Case Is = "Bottom"
                             While MoveItem = True
                                 System.Windows.Forms.Application.DoEvents()
-                                Me.Height = origx2 + (Cursor.Position.Y - ipY2)
+                                Me.Height = OldHeight + (Cursor.Position.Y - StartY)
                                 If Me.Height < 10 Then Me.Height = 10
                             End While
                         Case Is = "Left"
                             While MoveItem = True
                                 System.Windows.Forms.Application.DoEvents()
                                 If Cursor.Position.X <> newsize Then
-                                    Me.Left = origx - (ipx2 - Cursor.Position.X)
-                                    Me.Width = origx22 + (ipx2 - Cursor.Position.X)
+                                    Me.Left = OldLeft - (StartX - Cursor.Position.X)
+                                    Me.Width = OldWidth + (StartX - Cursor.Position.X)
                                     newsize = Cursor.Position.X
                                     If Me.Width < 10 Then Me.Width = 10
                                 End If
@@ -291,7 +291,7 @@ Public Class SuperLabel
                         Case Is = "Right"
                             While MoveItem = True
                                 System.Windows.Forms.Application.DoEvents()
-                                Me.Width = origx22 + (Cursor.Position.X - ipx2)
+                                Me.Width = OldWidth + (Cursor.Position.X - StartX)
                                 If Me.Width < 10 Then Me.Width = 10
                             End While
                         ' Corner cases follow only the horizontal cursor offset, so width and
@@ -301,10 +301,10 @@ Public Class SuperLabel
                             While MoveItem = True
                                 System.Windows.Forms.Application.DoEvents()
                                 If Cursor.Position.X <> newsize Then
-                                    Me.Left = origx - (ipx2 - Cursor.Position.X)
-                                    Me.Top = Origy - (ipx2 - Cursor.Position.X)
-                                    Me.Width = origx22 + (ipx2 - Cursor.Position.X)
-                                    Me.Height = origx2 + (ipx2 - Cursor.Position.X)
+                                    Me.Left = OldLeft - (StartX - Cursor.Position.X)
+                                    Me.Top = OldTop - (StartX - Cursor.Position.X)
+                                    Me.Width = OldWidth + (StartX - Cursor.Position.X)
+                                    Me.Height = OldHeight + (StartX - Cursor.Position.X)
                                     newsize = Cursor.Position.X
                                     If Me.Width < 10 Then Me.Width = 10
                                     If Me.Height < 10 Then Me.Height = 10
@@ -314,9 +314,9 @@ Public Class SuperLabel
                             While MoveItem = True
                                 System.Windows.Forms.Application.DoEvents()
                                 If Cursor.Position.X <> newsize Then
-                                    Me.Top = Origy - (Cursor.Position.X - ipx2)
-                                    Me.Width = origx22 + (Cursor.Position.X - ipx2)
-                                    Me.Height = origx2 + (Cursor.Position.X - ipx2)
+                                    Me.Top = OldTop - (Cursor.Position.X - StartX)
+                                    Me.Width = OldWidth + (Cursor.Position.X - StartX)
+                                    Me.Height = OldHeight + (Cursor.Position.X - StartX)
                                     newsize = Cursor.Position.X
                                     If Me.Width < 10 Then Me.Width = 10
                                     If Me.Height < 10 Then Me.Height = 10
@@ -326,9 +326,9 @@ Public Class SuperLabel
                             While MoveItem = True
                                 System.Windows.Forms.Application.DoEvents()
                                 If Cursor.Position.X <> newsize Then
-                                    Me.Left = origx - (ipx2 - Cursor.Position.X)
-                                    Me.Width = origx22 + (ipx2 - Cursor.Position.X)
-                                    Me.Height = origx2 + (ipx2 - Cursor.Position.X)
+                                    Me.Left = OldLeft - (StartX - Cursor.Position.X)
+                                    Me.Width = OldWidth + (StartX - Cursor.Position.X)
+                                    Me.Height = OldHeight + (StartX - Cursor.Position.X)
                                     newsize = Cursor.Position.X
                                     If Me.Width < 10 Then Me.Width = 10
                                     If Me.Height < 10 Then Me.Height = 10
@@ -338,8 +338,8 @@ Public Class SuperLabel
                             While MoveItem = True
                                 System.Windows.Forms.Application.DoEvents()
                                 If Cursor.Position.X <> newsize Then
-                                    Me.Height = origx2 + (Cursor.Position.X - ipx2)
-                                    Me.Width = origx22 + (Cursor.Position.X - ipx2)
+                                    Me.Height = OldHeight + (Cursor.Position.X - StartX)
+                                    Me.Width = OldWidth + (Cursor.Position.X - StartX)
                                     newsize = Cursor.Position.X
                                     If Me.Width < 10 Then Me.Width = 10
                                     If Me.Height < 10 Then Me.Height = 10

@@ -58,7 +58,7 @@ Public Class SuperLineShape
             Me.Dispose()
         End If
     End Sub
-    Private Sub SuperPictureBox_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub SuperLineShape_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         MainformFocused = True
         ' These are the starting points a group drag offsets from.
         OriginalX1 = X1
@@ -189,7 +189,7 @@ Public Class SuperLineShape
                     Do While MoveItem = True
                         Application.DoEvents()
                         If DestroyMouseEvent = True Then
-                            SuperPictureBox_MouseUp(sender, e)
+                            SuperLineShape_MouseUp(sender, e)
                             Exit Do
                         End If
 #Enable Warning BC42016 ' Conversion From Object To Short Is an Implicit conversion
@@ -279,7 +279,7 @@ Public Class SuperLineShape
     ''' Clearing MoveItem ends whichever drag loop is running. The current ends become the originals
     ''' for the next drag.
     ''' </summary>
-    Private Sub SuperPictureBox_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub SuperLineShape_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         Selected = False
 #Disable Warning BC42016 ' Conversion From Object To Short Is an Implicit conversion
         ItemName = Nothing

@@ -122,7 +122,7 @@ Public Class SuperPanel
         Me.Refresh()
     End Sub
 
-    Private Sub SuperLabel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub SuperPanel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim BlueBrush As New SolidBrush(Color.Blue)
         ' A panel marked with a FixedSingle border gets no extra outline.
         If Me.BorderStyle = Windows.Forms.BorderStyle.FixedSingle Then Exit Sub
@@ -149,7 +149,7 @@ Public Class SuperPanel
         End If
 
     End Sub
-    Private Sub Keyd(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles Me.PreviewKeyDown
+    Private Sub SuperPanel_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles Me.PreviewKeyDown
         ' 46 is the Delete key. Only the Deleted flag is set here, and the panel stays in place.
         If e.KeyValue = 46 Then
             Deleted = True

@@ -88,7 +88,7 @@ Public Class SuperPictureBox
         
     End Sub
 
-    Private Sub KeyD(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles Me.PreviewKeyDown
+    Private Sub SuperPictureBox_PreviewKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles Me.PreviewKeyDown
         If e.KeyCode = Keys.ControlKey Then
             ControlDown = True
             

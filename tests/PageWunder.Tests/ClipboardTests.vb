@@ -21,7 +21,7 @@ Public Class ClipboardTests
 
     <Fact>
     Public Sub CopyPastesANewObjectAtThePoint()
-        Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(60, 700, 120, 40))
+        Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(60, 700, 120, 40))
         Box.Text = "Copied"
         Menu("Copy")
         PasteAt(400, 750)
@@ -35,7 +35,7 @@ Public Class ClipboardTests
     <Fact>
     Public Sub ALineCopiedFirstLeavesTheObjectsAfterItAtThePoint()
         OnANewPage(Sub(Page)
-                       Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(300, 100, 100, 30))
+                       Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(300, 100, 100, 30))
                        PageTests.DrawLine(50, 50, 150, 50)
                        SelectionTests.HoldingCtrl(Sub() SelectionTests.ClickAt(Box, 20, 15))
                        Assert.Equal(2, SelectedObjects.Count)
@@ -47,7 +47,7 @@ Public Class ClipboardTests
 
     <Fact>
     Public Sub CutTakesTheObjectAwayAndPasteBringsItBackUnderItsName()
-        Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(60, 800, 120, 40))
+        Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(60, 800, 120, 40))
         Menu("Cut")
         Assert.False(Doc.Controls.Contains(Box))
         Assert.False(MainEditor.ObjectList.Items.Contains(Box.Name))
@@ -60,9 +60,9 @@ Public Class ClipboardTests
     <Fact>
     Public Sub CopyFromTheMenuOfABoxThatWasNotSelectedCopiesThatBox()
         OnANewPage(Sub(Page)
-                       Dim First As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(50, 50, 150, 40))
+                       Dim First As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(50, 50, 150, 40))
                        First.Text = "Alpha note"
-                       Dim Second As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(50, 150, 150, 40))
+                       Dim Second As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(50, 150, 150, 40))
                        Second.Text = "Beta note"
                        TextTests.FromTheMenu(First, "Copy")
                        PasteAt(300, 300)

@@ -29,7 +29,7 @@ Public Class DocumentTests
                        Dim Setups() As String = {"Normal", "GreetingCard", "BusinessCard", "Normal", "TriFold"}
                        Dim Sizes() As Size = {New Size(850, 1100), New Size(850, 1100), New Size(350, 200), New Size(1100, 850), New Size(1100, 850)}
                        For i As Integer = 0 To 4
-                           MainEditor.ComboBox1.SelectedIndex = i
+                           MainEditor.PageSetupList.SelectedIndex = i
                            Assert.Equal(Setups(i), Doc.SetupType)
                            Assert.Equal(Sizes(i), Doc.Size)
                        Next
@@ -42,11 +42,11 @@ Public Class DocumentTests
     <Fact>
     Public Sub ADocumentIsSavedClosedAndOpenedWithEveryObject()
         Dim Doc As SuperDocument = NewDocument()
-        Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(20, 30, 150, 40))
+        Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(20, 30, 150, 40))
         Box.Text = "Saved text"
         Box.ForeColor = Color.Red
         Box.DrawBorder = True
-        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.Button5, New Rectangle(200, 30, 150, 40))
+        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.ArtTextButton, New Rectangle(200, 30, 150, 40))
         Art.ArtText = "Saved art"
         Art.Rotation = 30
         Art.Shadow = True
@@ -55,7 +55,7 @@ Public Class DocumentTests
         Dim Text3d As Super3dText = Add3dText("Saved 3D")
         Text3d.Location = New Point(200, 200)
         Text3d.Extrusion = 7
-        WhileRunning(Sub() Click(MainEditor.Button6), Sub() Mouse(Doc, "Down", 20, 400), Sub() Mouse(Doc, "Move", 300, 450), Sub() Mouse(Doc, "Up", 300, 450))
+        WhileRunning(Sub() Click(MainEditor.DrawLineButton), Sub() Mouse(Doc, "Down", 20, 400), Sub() Mouse(Doc, "Move", 300, 450), Sub() Mouse(Doc, "Up", 300, 450))
         Dim File As String = IO.Path.Combine(IO.Path.GetTempPath(), "pagewunder-saved.apm")
         IO.File.Delete(File)
         WhileRunning(Sub() Click(MainEditor.Command_Save), ChooseFile(File))

@@ -5,7 +5,7 @@ Public Class PageTests
     Public Shared Function DrawLine(ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As SuperLineShape
         Dim Doc As SuperDocument = Docs(CurrentDoc)
         ParkPointer()
-        WhileRunning(Sub() Click(MainEditor.Button6),
+        WhileRunning(Sub() Click(MainEditor.DrawLineButton),
                      Sub() Mouse(Doc, "Down", X1, Y1),
                      Sub() Mouse(Doc, "Move", X2, Y2),
                      Sub() Mouse(Doc, "Up", X2, Y2))
@@ -45,7 +45,7 @@ Public Class PageTests
         OnANewPage(Sub(Page)
                        Dim Background As Image = Image.FromFile(PictureFile(Color.Green))
                        Page.BackgroundImage = Background
-                       WhileRunning(Sub() Click(MainEditor.Button6), Sub() Click(MainEditor.Button6))
+                       WhileRunning(Sub() Click(MainEditor.DrawLineButton), Sub() Click(MainEditor.DrawLineButton))
                        Assert.True(cancel)
                        Assert.Same(Background, Page.BackgroundImage)
                        Assert.Equal(Cursors.Arrow, Page.Cursor)
@@ -70,24 +70,24 @@ Public Class PageTests
 
     <Fact>
     Public Sub ViewGridDrawsTheGridAndUntickingRemovesIt()
-        MainEditor.CheckBox1.Checked = True
+        MainEditor.ViewGridCheckBox.Checked = True
         Pump(2000)
         Assert.Equal(Color.LightBlue.ToArgb(), PixelAt(Doc, Doc.GridStep, 7).ToArgb())
-        MainEditor.CheckBox1.Checked = False
+        MainEditor.ViewGridCheckBox.Checked = False
         Pump(300)
         Assert.Equal(Color.White.ToArgb(), PixelAt(Doc, Doc.GridStep, 7).ToArgb())
     End Sub
 
     <Fact>
     Public Sub TriFoldAndGreetingCardShowTheirGuides()
-        MainEditor.ComboBox1.SelectedIndex = 4
+        MainEditor.PageSetupList.SelectedIndex = 4
         Pump(300)
         Assert.Equal(New Size(1100, 850), Doc.Size)
         Assert.Equal(Color.LightGray.ToArgb(), PixelAt(Doc, 367, 7).ToArgb())
-        MainEditor.ComboBox1.SelectedIndex = 1
+        MainEditor.PageSetupList.SelectedIndex = 1
         Pump(300)
         Assert.Equal(Color.LightGray.ToArgb(), PixelAt(Doc, 425, 40).ToArgb())
-        MainEditor.ComboBox1.SelectedIndex = 0
+        MainEditor.PageSetupList.SelectedIndex = 0
         Pump(300)
         Assert.Equal(Color.White.ToArgb(), PixelAt(Doc, 425, 40).ToArgb())
     End Sub

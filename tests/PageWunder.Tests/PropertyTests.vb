@@ -41,10 +41,10 @@ Public Class PropertyTests
 
     <Fact>
     Public Sub EachKindOfObjectShowsItsSettings()
-        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.Button5, New Rectangle(100, 100, 100, 40))
+        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.ArtTextButton, New Rectangle(100, 100, 100, 40))
         Assert.Equal("Rotation", Grid.Rows(15).Cells(0).Value)
         Assert.Equal(Art.ArtText, Value("Text"))
-        Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(100, 200, 100, 40))
+        Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(100, 200, 100, 40))
         Assert.Equal(Box.Name, Value("Name"))
         Assert.Equal(Box.Font.Size.ToString(), Value("Font Size"))
         Dim Picture As SuperPictureBox = AddPicture(Color.Red)
@@ -63,7 +63,7 @@ Public Class PropertyTests
 
     <Fact>
     Public Sub ANewNameRenamesTheObjectInTheListAndTheZorder()
-        Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(100, 300, 100, 40))
+        Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(100, 300, 100, 40))
         Dim OldName As String = Box.Name
         TypeIn("Name", "Headline")
         Assert.Equal("Headline", Box.Name)
@@ -74,7 +74,7 @@ Public Class PropertyTests
 
     <Fact>
     Public Sub TypedValuesAreApplied()
-        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.Button5, New Rectangle(100, 400, 100, 40))
+        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.ArtTextButton, New Rectangle(100, 400, 100, 40))
         TypeIn("Text", "Typed in")
         TypeIn("Font Size", "30")
         TypeIn("Border Width", "4")
@@ -100,7 +100,7 @@ Public Class PropertyTests
 
     <Fact>
     Public Sub TrueFalseSettingsAreSwitchedFromTheirMenu()
-        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.Button5, New Rectangle(100, 500, 100, 40))
+        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.ArtTextButton, New Rectangle(100, 500, 100, 40))
         Choose("Border", "True")
         Choose("Double Border", "True")
         Choose("Outline", "True")
@@ -113,7 +113,7 @@ Public Class PropertyTests
 
     <Fact>
     Public Sub AColourSettingIsMadeTransparentTakesThePalettesColourAndOneFromTheDialog()
-        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.Button5, New Rectangle(100, 600, 100, 40))
+        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.ArtTextButton, New Rectangle(100, 600, 100, 40))
         Choose("Outline Color", "Set Transparent")
         Assert.Equal(Color.Transparent, Art.OutlineColor)
         Click(MainEditor.PictureBox1)
@@ -130,10 +130,10 @@ Public Class PropertyTests
                         Return Sub() AllControls(WaitForForm(Function(f) f.GetType().Name = "DialogForm")).OfType(Of Button).First(Function(b) b.Text = Choice).PerformClick()
                     End Function
         MainEditor.colors.Color = Color.Teal
-        WhileRunning(Sub() Run(MainEditor, "LinkLabel1_LinkClicked", MainEditor.MoreColorsLink, Nothing), Press("OK"))
+        WhileRunning(Sub() Run(MainEditor, "MoreColorsLink_LinkClicked", MainEditor.MoreColorsLink, Nothing), Press("OK"))
         Assert.Equal(Color.Teal.ToArgb(), MainEditor.SelectedColor.BackColor.ToArgb())
         Click(MainEditor.PictureBox1)
-        WhileRunning(Sub() Run(MainEditor, "LinkLabel1_LinkClicked", MainEditor.MoreColorsLink, Nothing), Press("Cancel"))
+        WhileRunning(Sub() Run(MainEditor, "MoreColorsLink_LinkClicked", MainEditor.MoreColorsLink, Nothing), Press("Cancel"))
         Assert.Equal(MainEditor.PictureBox1.BackColor, MainEditor.SelectedColor.BackColor)
     End Sub
 
@@ -148,7 +148,7 @@ Public Class PropertyTests
 
     <Fact>
     Public Sub FontsShadowsAndDashStylesArePickedFromTheirMenus()
-        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.Button5, New Rectangle(100, 700, 100, 40))
+        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.ArtTextButton, New Rectangle(100, 700, 100, 40))
         Dim Family As String = MainEditor.Menu_Font.Items(1).Text
         Choose("Font", Family)
         Choose("Shadow Orientation", "North West")
@@ -178,7 +178,7 @@ Public Class PropertyTests
 
     <Fact>
     Public Sub AnArtTextsTextureIsLoadedAndReset()
-        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.Button5, New Rectangle(300, 100, 100, 40))
+        Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.ArtTextButton, New Rectangle(300, 100, 100, 40))
         WhileRunning(Sub() Choose("Texture", "Open"), ChooseFile(PictureFile(Color.Green)))
         Assert.NotNull(Art.FillTexture)
         Choose("Texture", "Reset")

@@ -15,8 +15,8 @@ Public Class SelectionTests
     <Fact>
     Public Sub AClickSelectsCtrlClicksAddAndTheGroupMovesAndIsDeletedTogether()
         OnANewPage(Sub(Page)
-                       Dim First As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(50, 50, 120, 30))
-                       Dim Second As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(250, 50, 120, 30))
+                       Dim First As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(50, 50, 120, 30))
+                       Dim Second As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(250, 50, 120, 30))
                        Dim Line As SuperLineShape = PageTests.DrawLine(50, 200, 250, 200)
                        ClickAt(First, 20, 15)
                        Assert.Same(First, MyControl)
@@ -40,8 +40,8 @@ Public Class SelectionTests
     <Fact>
     Public Sub AnObjectChosenInTheListTakesTheSelectorFromTheCurrentOne()
         OnANewPage(Sub(Page)
-                       Dim First As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(50, 50, 120, 30))
-                       Dim Second As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(250, 50, 120, 30))
+                       Dim First As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(50, 50, 120, 30))
+                       Dim Second As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(250, 50, 120, 30))
                        Assert.True(Second.DrawSelector)
                        MainEditor.ObjectList.SelectedItem = First.Name
                        Assert.Same(First, MyControl)
@@ -53,10 +53,10 @@ Public Class SelectionTests
     <Fact>
     Public Sub TheAlignButtonsArrangeTheSelectionThatThenMovesTogether()
         OnANewPage(Sub(Page)
-                       MainEditor.ComboBox1.SelectedIndex = 2
-                       Dim Boxes() As SuperLabel = {TextTests.AddByDragging(MainEditor.Button1, New Rectangle(20, 20, 60, 20)),
-                                                    TextTests.AddByDragging(MainEditor.Button1, New Rectangle(150, 60, 80, 30)),
-                                                    TextTests.AddByDragging(MainEditor.Button1, New Rectangle(60, 120, 40, 16))}
+                       MainEditor.PageSetupList.SelectedIndex = 2
+                       Dim Boxes() As SuperLabel = {TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(20, 20, 60, 20)),
+                                                    TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(150, 60, 80, 30)),
+                                                    TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(60, 120, 40, 16))}
                        ClickAt(Boxes(0), 10, 10)
                        HoldingCtrl(Sub()
                                        ClickAt(Boxes(1), 10, 10)

@@ -12,12 +12,12 @@ Public Class StartTests
     <Fact>
     Public Sub TheNightDayPictureSwitchesBetweenTheThemes()
         Try
-            Click(MainEditor.PictureBox2)
+            Click(MainEditor.ColorSchemePicture)
             Assert.Equal(Color.White, MainEditor.BackColor)
             Assert.Equal(Color.Blue, MainEditor.PropertyList.DefaultCellStyle.ForeColor)
             Assert.Equal("White", GetSetting("Theme"))
             Assert.NotNull(MainEditor.Command_Save.Image)
-            Click(MainEditor.PictureBox2)
+            Click(MainEditor.ColorSchemePicture)
             Assert.Equal(Color.Black, MainEditor.BackColor)
             Assert.Equal(Color.White, MainEditor.PropertyList.DefaultCellStyle.ForeColor)
             Assert.Equal("Black", GetSetting("Theme"))
@@ -28,7 +28,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub AnArrowKeyMovesTheSelectionOnePixelATick()
-        Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(400, 300, 80, 30))
+        Dim Box As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(400, 300, 80, 30))
         MainEditor.Activate()
         MainformFocused = True
         Xdo("keydown Right sleep 0.5 keyup Right")
@@ -40,9 +40,9 @@ Public Class StartTests
     <Fact>
     Public Sub TheFullScreenButtonGivesThePageTheWholeFormAndBack()
         Dim Normal As Rectangle = MainEditor.EditorPanel.Bounds
-        Click(MainEditor.Button4)
+        Click(MainEditor.FullScreenButton)
         Assert.Equal(New Rectangle(Point.Empty, MainEditor.Size), MainEditor.EditorPanel.Bounds)
-        Click(MainEditor.Button4)
+        Click(MainEditor.FullScreenButton)
         Assert.Equal(Normal, MainEditor.EditorPanel.Bounds)
     End Sub
 

@@ -256,15 +256,15 @@ Public Module Objects
                End Sub
     End Function
 
-    ''' <summary>The picture tool (Button2) with a picture file chosen.</summary>
+    ''' <summary>The picture tool (PictureButton) with a picture file chosen.</summary>
     Public Function AddPicture(ByVal Fill As Color) As SuperPictureBox
-        WhileRunning(Sub() Click(MainEditor.Button2), ChooseFile(PictureFile(Fill)))
+        WhileRunning(Sub() Click(MainEditor.PictureButton), ChooseFile(PictureFile(Fill)))
         Return MyControl
     End Function
 
-    ''' <summary>The 3D-text tool (Button3) with a text entered and OK.</summary>
+    ''' <summary>The 3D-text tool (Text3dButton) with a text entered and OK.</summary>
     Public Function Add3dText(ByVal Text As String) As Super3dText
-        WhileRunning(Sub() Click(MainEditor.Button3),
+        WhileRunning(Sub() Click(MainEditor.Text3dButton),
                      Sub()
                          Dim Form As _3dText = WaitForForm(Function(f) TypeOf f Is _3dText)
                          Form.TextBox2.Text = Text

@@ -40,7 +40,7 @@ Public Class Text3dTests
     <Fact>
     Public Sub CancelAddsNothingAndTheEditorGoesOn()
         Dim Count As Integer = Docs(CurrentDoc).Controls.Count
-        WhileRunning(Sub() Click(MainEditor.Button3),
+        WhileRunning(Sub() Click(MainEditor.Text3dButton),
                      Sub() CType(WaitForForm(Function(f) TypeOf f Is _3dText), _3dText).CancelButton1.PerformClick())
         Assert.Equal("Cancel", Text3dName)
         Assert.Equal(Count, Docs(CurrentDoc).Controls.Count)

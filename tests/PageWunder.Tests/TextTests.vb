@@ -2,7 +2,7 @@
 Public Class TextTests
     Private ReadOnly Doc As SuperDocument = Docs(CurrentDoc)
 
-    ''' <summary>The text tool (Button1) or the art-text tool (Button5), then a drag on the page.</summary>
+    ''' <summary>The text tool (TextButton) or the art-text tool (ArtTextButton), then a drag on the page.</summary>
     Public Shared Function AddByDragging(ByVal Tool As Button, ByVal Area As Rectangle) As Object
         Dim Doc As SuperDocument = Docs(CurrentDoc)
         ParkPointer()
@@ -25,7 +25,7 @@ Public Class TextTests
 
     <Fact>
     Public Sub ATextBoxIsDrawnThenItsTextIsTypedAndEntered()
-        Dim Box As SuperLabel = AddByDragging(MainEditor.Button1, New Rectangle(50, 400, 200, 60))
+        Dim Box As SuperLabel = AddByDragging(MainEditor.TextButton, New Rectangle(50, 400, 200, 60))
         Assert.Equal(New Rectangle(50, 400, 200, 60), Box.Bounds)
         Assert.Equal("[Enter Text]", Box.Text)
         Assert.Equal(Box.Name, MainEditor.ObjectList.SelectedItem)
@@ -38,7 +38,7 @@ Public Class TextTests
 
     <Fact>
     Public Sub ArtTextIsDrawnThenItsTextIsTypedAndEntered()
-        Dim Art As SuperArtText = AddByDragging(MainEditor.Button5, New Rectangle(300, 400, 220, 80))
+        Dim Art As SuperArtText = AddByDragging(MainEditor.ArtTextButton, New Rectangle(300, 400, 220, 80))
         Assert.StartsWith("CoolerText", Art.Name)
         Assert.Equal(New Point(300, 400), Art.Location)
         MainEditor.ControlText.Text = "Cool"
@@ -49,7 +49,7 @@ Public Class TextTests
 
     <Fact>
     Public Sub TheTextToolsChangeTheSelection()
-        Dim Box As SuperLabel = AddByDragging(MainEditor.Button1, New Rectangle(50, 500, 200, 60))
+        Dim Box As SuperLabel = AddByDragging(MainEditor.TextButton, New Rectangle(50, 500, 200, 60))
         MainEditor.Fonts.Text = MainEditor.Fonts.Items(1)
         MainEditor.FontSize.Text = "20"
         Assert.Equal(MainEditor.Fonts.Items(1), Box.Font.Name)
@@ -89,7 +89,7 @@ Public Class TextTests
     <Fact>
     Public Sub SizeFromTheMenuFollowsThePointerUntilTheNextClick()
         OnANewPage(Sub(Page)
-                       Dim Box As SuperLabel = AddByDragging(MainEditor.Button1, New Rectangle(50, 50, 200, 40))
+                       Dim Box As SuperLabel = AddByDragging(MainEditor.TextButton, New Rectangle(50, 50, 200, 40))
                        FromTheMenu(Box, "Size", 60, 30)
                        Assert.Equal(New Size(260, 70), Box.Size)
                    End Sub)
@@ -98,7 +98,7 @@ Public Class TextTests
     <Fact>
     Public Sub RotateFromTheMenuFollowsThePointerUntilTheNextClick()
         OnANewPage(Sub(Page)
-                       Dim Art As SuperArtText = AddByDragging(MainEditor.Button5, New Rectangle(50, 50, 200, 60))
+                       Dim Art As SuperArtText = AddByDragging(MainEditor.ArtTextButton, New Rectangle(50, 50, 200, 60))
                        FromTheMenu(Art, "Rotate", 45, 0)
                        Assert.Equal(CShort(45), Art.Rotation)
                    End Sub)
@@ -111,7 +111,7 @@ Public Class TextTests
     <Fact>
     Public Sub TheOffScreenFormIsNotResizedWhileAMenuIsOpen()
         OnANewPage(Sub(Page)
-                       Dim Art As SuperArtText = AddByDragging(MainEditor.Button5, New Rectangle(50, 50, 150, 40))
+                       Dim Art As SuperArtText = AddByDragging(MainEditor.ArtTextButton, New Rectangle(50, 50, 150, 40))
                        Pump(1500)
                        Dim Resized As Integer = 0
                        Dim Count As EventHandler = Sub() Resized += 1

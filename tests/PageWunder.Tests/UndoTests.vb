@@ -48,8 +48,8 @@ Public Class UndoTests
     <Fact>
     Public Sub TextBoxMovesAreUndoneInReverseOrderAndRedone()
         OnANewPage(Sub(Page)
-                       Dim First As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(50, 50, 120, 30))
-                       Dim Second As SuperLabel = TextTests.AddByDragging(MainEditor.Button1, New Rectangle(50, 200, 120, 30))
+                       Dim First As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(50, 50, 120, 30))
+                       Dim Second As SuperLabel = TextTests.AddByDragging(MainEditor.TextButton, New Rectangle(50, 200, 120, 30))
                        DragBy(First, 30, 15, 60, 40)
                        DragBy(Second, 30, 15, 60, 40)
                        Assert.Equal(New Point(110, 90), First.Location)
@@ -66,7 +66,7 @@ Public Class UndoTests
     <Fact>
     Public Sub UndoOfTheFirstMoveOfArtTextPutsItWhereItWasMade()
         OnANewPage(Sub(Page)
-                       Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.Button5, New Rectangle(100, 80, 150, 40))
+                       Dim Art As SuperArtText = TextTests.AddByDragging(MainEditor.ArtTextButton, New Rectangle(100, 80, 150, 40))
                        DragBy(Art, 10, 8, 60, 40)
                        Assert.Equal(New Point(160, 120), Art.Location)
                        Click(MainEditor.UndoMoves)
