@@ -75,10 +75,10 @@ Partial Public Class Editor
         Loop
         ObjectList.Items.Add(ItemToAdd.Name)
         Docs(CurrentDoc).Cursor = Cursors.Arrow
-        ItemToAdd.left = Docs(CurrentDoc).DrawRect1.Left
-        ItemToAdd.top = Docs(CurrentDoc).DrawRect1.Top
-        ItemToAdd.height = Docs(CurrentDoc).DrawRect1.Height
-        ItemToAdd.width = Docs(CurrentDoc).DrawRect1.Width
+        ItemToAdd.left = Docs(CurrentDoc).DrawingRect.Left
+        ItemToAdd.top = Docs(CurrentDoc).DrawingRect.Top
+        ItemToAdd.height = Docs(CurrentDoc).DrawingRect.Height
+        ItemToAdd.width = Docs(CurrentDoc).DrawingRect.Width
         ItemToAdd.ItsContextMenu = Menu_RightClick
         Docs(CurrentDoc).Controls.Add(ItemToAdd)
         MyControl = ItemToAdd

@@ -236,12 +236,10 @@ Partial Public Class Editor
         Select Case Docs(CurrentDoc).SetupType
             Case "BusinessCard"
                 Dim snapshot As Bitmap = GetSnapShot(sender, e)
-                Dim Readyfor_Printer As Bitmap = CompileBusinessCard(snapshot, False)
-                DocumentToPrint = Readyfor_Printer
+                DocumentToPrint = CompileBusinessCard(snapshot, False)
             Case "GreetingCard"
                 Dim snapshot As Bitmap = GetSnapShot(sender, e)
-                Dim Readyfor_Printer As Bitmap = CompileGreetingCard(snapshot)
-                DocumentToPrint = Readyfor_Printer
+                DocumentToPrint = CompileGreetingCard(snapshot)
             Case Else
                 GetSnapShot(sender, e)
         End Select
@@ -323,12 +321,12 @@ Partial Public Class Editor
         ' Only a press on the drag edge that MouseMove found resizes the panel.
         If adjustobjectpanel = False Then Exit Sub
         Dim MouseX As Short = Cursor.Position.X
-        MouseDown1 = True
+        MouseIsDown = True
         Dim MyStartWidth As Short = ObjectPanel.Width
         Dim Mouse_Start As Short = Cursor.Position.X
-        ' The resize runs inside this handler, pumping messages until MouseUp clears MouseDown1.
+        ' The resize runs inside this handler, pumping messages until MouseUp clears MouseIsDown.
         ' The rotate buttons use the same flag.
-        While MouseDown1
+        While MouseIsDown
             System.Windows.Forms.Application.DoEvents()
             ' The width follows the cursor's horizontal travel since the press. The 10-pixel
             ' minimum is applied after the child controls have already been sized from the
@@ -371,7 +369,7 @@ Partial Public Class Editor
     End Sub
 
     Private Sub ObjectPanel_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ObjectPanel.MouseUp
-        MouseDown1 = False
+        MouseIsDown = False
 
     End Sub
 
@@ -435,9 +433,9 @@ Partial Public Class Editor
     ''' from the control, are swallowed so the loop runs until mouse up.
     ''' </summary>
     Private Sub RotateDown_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RotateDown.MouseDown
-        MouseDown1 = True
+        MouseIsDown = True
 
-        While MouseDown1
+        While MouseIsDown
             Windows.Forms.Application.DoEvents()
             Dim starttimex As Date = Now()
             Dim timepassed As TimeSpan = Nothing
@@ -461,7 +459,7 @@ Partial Public Class Editor
     End Sub
 
     Private Sub RotateDown_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RotateDown.MouseUp
-        MouseDown1 = False
+        MouseIsDown = False
         updateblits1 = True
     End Sub
 
@@ -470,9 +468,9 @@ Partial Public Class Editor
     ''' here, so an exception from MyControl leaves the loop.
     ''' </summary>
     Private Sub RotateUp_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RotateUp.MouseDown
-        MouseDown1 = True
+        MouseIsDown = True
 
-        While MouseDown1
+        While MouseIsDown
             Windows.Forms.Application.DoEvents()
             Dim starttimex As Date = Now()
             Dim timepassed As TimeSpan = Nothing
@@ -493,7 +491,7 @@ Partial Public Class Editor
     End Sub
 
     Private Sub RotateUp_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RotateUp.MouseUp
-        MouseDown1 = False
+        MouseIsDown = False
 
         updateblits1 = True
     End Sub

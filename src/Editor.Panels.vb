@@ -186,8 +186,8 @@ Partial Public Class Editor
         ' SetupType chooses the output path. Business and greeting cards are compiled from the
         ' snapshot, and every other type, tri-fold included, shows the raw snapshot.
         If Docs(CurrentDoc).SetupType = "BusinessCard" Then
-            Dim gdv As System.Drawing.Bitmap = GetSnapShot(sender, e)
-            Dim CBusinessCard As Bitmap = CompileBusinessCard(gdv, False)
+            Dim snapshot As System.Drawing.Bitmap = GetSnapShot(sender, e)
+            Dim CBusinessCard As Bitmap = CompileBusinessCard(snapshot, False)
             PreviewForm = New Preview1
             PreviewForm.PictureBox1.BackgroundImage = CBusinessCard
             ' The picture box is sized to the bitmap so the image is shown at full size.
@@ -197,8 +197,8 @@ Partial Public Class Editor
             Editor_Resize(sender, e)
 
         ElseIf Docs(CurrentDoc).SetupType = "GreetingCard" Then
-            Dim grr As System.Drawing.Bitmap = GetSnapShot(sender, e)
-            Dim CGreetCard As Bitmap = CompileGreetingCard(grr)
+            Dim snapshot As System.Drawing.Bitmap = GetSnapShot(sender, e)
+            Dim CGreetCard As Bitmap = CompileGreetingCard(snapshot)
             PreviewForm = New Preview1
             PreviewForm.PictureBox1.BackgroundImage = CGreetCard
             PreviewForm.PictureBox1.Height = CGreetCard.Height
@@ -207,11 +207,11 @@ Partial Public Class Editor
             Editor_Resize(sender, e)
 
         Else
-            Dim OutputTest As System.Drawing.Bitmap = GetSnapShot(sender, e)
+            Dim snapshot As System.Drawing.Bitmap = GetSnapShot(sender, e)
             PreviewForm = New Preview1
-            PreviewForm.PictureBox1.BackgroundImage = OutputTest
-            PreviewForm.PictureBox1.Height = OutputTest.Height
-            PreviewForm.PictureBox1.Width = OutputTest.Width
+            PreviewForm.PictureBox1.BackgroundImage = snapshot
+            PreviewForm.PictureBox1.Height = snapshot.Height
+            PreviewForm.PictureBox1.Width = snapshot.Width
             PreviewForm.Show()
             Editor_Resize(sender, e)
         End If

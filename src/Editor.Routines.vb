@@ -330,9 +330,9 @@ Partial Public Class Editor
     Public Sub FillColorPalete()
 
         Dim DrawHue As Short = 0
-        Dim ColorPalasto As New Bitmap(255, 68)
+        Dim PaletteBitmap As New Bitmap(255, 68)
         Dim SetHue As Short = 0
-        Dim picNum As Graphics = Graphics.FromImage(ColorPalasto)
+        Dim PaletteGraphics As Graphics = Graphics.FromImage(PaletteBitmap)
         Dim SetSat As Short = 0
 
 
@@ -345,7 +345,7 @@ Partial Public Class Editor
                 ' from 0 to 255 across each row, for example red alone in rows 0 to 7 and red plus
                 ' blue in rows 24 to 33. Rows that match no rule stay black.
                 Dim PalettePen As New Pen(Color.FromArgb(SetSat, SetHue, DrawHue))
-                picNum.DrawLine(PalettePen, Saturation, Tint, Saturation + 2, Tint + 2)
+                PaletteGraphics.DrawLine(PalettePen, Saturation, Tint, Saturation + 2, Tint + 2)
                 PalettePen.Dispose()
                 If Tint <= 7 And Tint > -1 Then
                     SetSat += 1
@@ -392,8 +392,8 @@ Partial Public Class Editor
 
         Next
 
-        picNum.Dispose()
-        ExtenedColorPalete.BackgroundImage = ColorPalasto
+        PaletteGraphics.Dispose()
+        ExtenedColorPalete.BackgroundImage = PaletteBitmap
 
 
     End Sub
@@ -402,10 +402,10 @@ Partial Public Class Editor
 
         If DrawLine Then
             ModelLine.Visible = True
-            ' DrawRect1 is relative to the document, so the document's Left and Top are added to
+            ' DrawingRect is relative to the document, so the document's Left and Top are added to
             ' get container coordinates. For example, 20 + 30 = 50.
-            ModelLine.StartPoint = New Point(Docs(CurrentDoc).Left + Docs(CurrentDoc).DrawRect1.Left, Docs(CurrentDoc).Top + Docs(CurrentDoc).DrawRect1.Top)
-            ModelLine.EndPoint = New Point(Docs(CurrentDoc).Left + Docs(CurrentDoc).DrawRect1.Left + Docs(CurrentDoc).DrawRect1.Width, Docs(CurrentDoc).Top + Docs(CurrentDoc).DrawRect1.Top + Docs(CurrentDoc).DrawRect1.Height)
+            ModelLine.StartPoint = New Point(Docs(CurrentDoc).Left + Docs(CurrentDoc).DrawingRect.Left, Docs(CurrentDoc).Top + Docs(CurrentDoc).DrawingRect.Top)
+            ModelLine.EndPoint = New Point(Docs(CurrentDoc).Left + Docs(CurrentDoc).DrawingRect.Left + Docs(CurrentDoc).DrawingRect.Width, Docs(CurrentDoc).Top + Docs(CurrentDoc).DrawingRect.Top + Docs(CurrentDoc).DrawingRect.Height)
         End If
         If DrawRect Then
 
@@ -415,23 +415,23 @@ Partial Public Class Editor
             DST.Visible = True
             DSB.Visible = True
 
-            DSL.Top = Docs(CurrentDoc).Top + Docs(CurrentDoc).DrawRect1.Top
-            DSL.Left = Docs(CurrentDoc).Left + Docs(CurrentDoc).DrawRect1.Left
-            DSL.Height = Docs(CurrentDoc).DrawRect1.Height
+            DSL.Top = Docs(CurrentDoc).Top + Docs(CurrentDoc).DrawingRect.Top
+            DSL.Left = Docs(CurrentDoc).Left + Docs(CurrentDoc).DrawingRect.Left
+            DSL.Height = Docs(CurrentDoc).DrawingRect.Height
 
-            DSR.Top = Docs(CurrentDoc).Top + Docs(CurrentDoc).DrawRect1.Top
-            DSR.Left = Docs(CurrentDoc).DrawRect1.Left + Docs(CurrentDoc).DrawRect1.Width + Docs(CurrentDoc).Left
+            DSR.Top = Docs(CurrentDoc).Top + Docs(CurrentDoc).DrawingRect.Top
+            DSR.Left = Docs(CurrentDoc).DrawingRect.Left + Docs(CurrentDoc).DrawingRect.Width + Docs(CurrentDoc).Left
 
-            DSR.Height = Docs(CurrentDoc).DrawRect1.Height
+            DSR.Height = Docs(CurrentDoc).DrawingRect.Height
 
 
-            DST.Left = Docs(CurrentDoc).Left + Docs(CurrentDoc).DrawRect1.Left
-            DST.Top = Docs(CurrentDoc).Top + Docs(CurrentDoc).DrawRect1.Top
-            DST.Width = Docs(CurrentDoc).DrawRect1.Width
+            DST.Left = Docs(CurrentDoc).Left + Docs(CurrentDoc).DrawingRect.Left
+            DST.Top = Docs(CurrentDoc).Top + Docs(CurrentDoc).DrawingRect.Top
+            DST.Width = Docs(CurrentDoc).DrawingRect.Width
 
-            DSB.Left = Docs(CurrentDoc).Left + Docs(CurrentDoc).DrawRect1.Left
-            DSB.Top = Docs(CurrentDoc).Top + Docs(CurrentDoc).DrawRect1.Top + Docs(CurrentDoc).DrawRect1.Height
-            DSB.Width = Docs(CurrentDoc).DrawRect1.Width
+            DSB.Left = Docs(CurrentDoc).Left + Docs(CurrentDoc).DrawingRect.Left
+            DSB.Top = Docs(CurrentDoc).Top + Docs(CurrentDoc).DrawingRect.Top + Docs(CurrentDoc).DrawingRect.Height
+            DSB.Width = Docs(CurrentDoc).DrawingRect.Width
 
 
         End If

@@ -319,9 +319,6 @@ Private Sub ChangeViewedDocument(ByVal DocumentName As String)
         End If
 
 
-        Dim senderdoc As Object = New Object
-        Dim je As EventArgs = New EventArgs
-
         HScrollBar1.Minimum = 0
         VScrollBar1.Minimum = 0
         HScrollBar1.Value = 0

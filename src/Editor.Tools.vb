@@ -478,10 +478,10 @@ Partial Public Class Editor
             Dim x As New SuperLineShape
             With x
 
-                ' The line runs from the top-left to the bottom-right of DrawRect1. A rect at
+                ' The line runs from the top-left to the bottom-right of DrawingRect. A rect at
                 ' (10,20) with size 30x40 gives (10,20) to (40,60).
-                .StartPoint = New Point(Docs(CurrentDoc).DrawRect1.Left, Docs(CurrentDoc).DrawRect1.Top)
-                .EndPoint = New Point(Docs(CurrentDoc).DrawRect1.Left + Docs(CurrentDoc).DrawRect1.Width, Docs(CurrentDoc).DrawRect1.Top + Docs(CurrentDoc).DrawRect1.Height)
+                .StartPoint = New Point(Docs(CurrentDoc).DrawingRect.Left, Docs(CurrentDoc).DrawingRect.Top)
+                .EndPoint = New Point(Docs(CurrentDoc).DrawingRect.Left + Docs(CurrentDoc).DrawingRect.Width, Docs(CurrentDoc).DrawingRect.Top + Docs(CurrentDoc).DrawingRect.Height)
                 ' The original coordinates are captured only after both points are set, so they
                 ' match the new line.
                 .OriginalX1 = .X1

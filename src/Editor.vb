@@ -148,9 +148,8 @@ Partial Public Class Editor
     Dim Zorder As IDictionary
     Dim ItemToAdd As Object
 
-    Dim Beavis As Integer = 1
     Dim DrawGrid As Boolean = True
-    Dim MouseDown1 As Boolean = False
+    Dim MouseIsDown As Boolean = False
     Dim FromCut As Boolean = False
     Dim NewDoc As New SuperDocument
 
@@ -187,8 +186,6 @@ Partial Public Class Editor
     ''' </summary>
     Private Undos(4) As SuperDocument
 
-    Dim Swing As SwingType
-    Dim Sigh As SwingType
     ''' <summary>
     ''' Ticks is 16-bit, as is PreviousWheelClicks, so each tops out at 32767. Counting past that
     ''' throws an OverflowException under VB's default overflow checking.

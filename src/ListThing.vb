@@ -85,11 +85,11 @@ Public Class ListThing
         DrawButtons()
     End Sub
 
-    Dim Left1 = 5
-    Dim Top1 = 0
+    Dim NextLeft = 5
+    Dim NextTop = 0
     Public Sub DrawButtons()
-        Left1 = 5
-        Top1 = 0
+        NextLeft = 5
+        NextTop = 0
         Panel1.Controls.Clear()
         Up.Visible = False
         Down.Visible = False
@@ -98,7 +98,7 @@ Public Class ListThing
         ' Buttons are laid out left to right and wrap to a new row 28 pixels lower (height 25 plus
         ' a 3 pixel gap). The Up and Down arrows scroll by the same 28 pixels, one row per click.
         For Each button As ExtremeButton In AvailButtons
-            button.Left = Left1
+            button.Left = NextLeft
             button.Height = 25
             Dim graphics As Graphics = Me.CreateGraphics
             Dim size As SizeF = graphics.MeasureString(button.Text, button.Font)
@@ -107,7 +107,7 @@ Public Class ListThing
             If Module1.SelectedFilesTabName = button.Text Then
 
                 ' The selected tab sits two pixels lower than the others.
-                button.Top = 1 + Top1
+                button.Top = 1 + NextTop
                 ' Tab colours change only for a Black or White background. Any other background
                 ' keeps the current colours.
                 If Me.BackColor = Color.Black Then
@@ -121,7 +121,7 @@ Public Class ListThing
                     button.BackColor = Color.White
                 End If
             Else
-                button.Top = -1 + Top1
+                button.Top = -1 + NextTop
                 If Me.BackColor = Color.Black Then
                     button.BackColor = Color.FromArgb(40, 40, 40)
                     button.ForeColor = Color.YellowGreen
@@ -131,18 +131,18 @@ Public Class ListThing
                     button.ForeColor = Color.Navy
                 End If
             End If
-            Left1 = 5 + button.Left + button.Width
+            NextLeft = 5 + button.Left + button.Width
             ' A row ends once this button's right edge would leave no room for one more button of
             ' the same width plus 25 pixels. For example, with a 688 wide panel and a 60 wide
             ' button, the row wraps when the right edge passes 603. The current button stays on
             ' its row and only the next one moves down.
             If button.Left + button.Width > Panel1.Width - button.Width - 25 Then
-                Left1 = 5
+                NextLeft = 5
                 Moves += 1
-                Top1 += button.Height + 3
-                Panel1.Height = Top1 + 30
+                NextTop += button.Height + 3
+                Panel1.Height = NextTop + 30
             End If
-            If Top1 > 0 Then
+            If NextTop > 0 Then
                 Up.Visible = True
                 Down.Visible = True
             End If
@@ -180,7 +180,7 @@ Public Class ListThing
 
     Private Sub Down_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Down.MouseDown
         ' Scrolling stops once the panel top reaches the last row's offset.
-        If Panel1.Top > -(Top1) Then
+        If Panel1.Top > -(NextTop) Then
             Panel1.Top -= 28
         End If
     End Sub

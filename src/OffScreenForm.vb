@@ -85,13 +85,13 @@ ET:
     End Function
 
     Private Function GetSnapShot() As Bitmap
-        Dim Decals As Boolean = False
+        Dim GridWasShown As Boolean = False
 
         ' The grid is hidden during the capture and turned back on at the end, so it never shows
         ' in the snapshot.
         If Doc.Grid Then
             Doc.Grid = False
-            Decals = True
+            GridWasShown = True
         End If
 
         Dim P2 As New Bitmap(Doc.Width, Doc.Height)
@@ -168,7 +168,7 @@ ET:
 
         G2.DrawImage(P1, PtF)
 
-        If Decals Then Doc.Grid = True
+        If GridWasShown Then Doc.Grid = True
         Me.Top = 0
         Me.Left = 0
         Return P2

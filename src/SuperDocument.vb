@@ -17,9 +17,8 @@ Public Class SuperDocument
   Private isDrawing As Boolean
   Private CursePos As Point
 
-  Public DrawRect1 As System.Drawing.Rectangle
+  Public DrawingRect As System.Drawing.Rectangle
 
-  Private dr1 As Boolean
   Public MyShapeContainer As PowerPacks.ShapeContainer
   Public ShapeOnTop As Boolean
 
@@ -61,8 +60,8 @@ Public Class SuperDocument
   Private Sub SuperDocument_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseDown
     If DrawRect Or DrawLine Then
       DrawStart = e.Location
-      DrawRect1 = New Rectangle(e.Location, Size.Empty)
-      dr1 = True
+      DrawingRect = New Rectangle(e.Location, Size.Empty)
+      isDrawing = True
     ElseIf e.Button = MouseButtons.Right Then
       PastePoint = e.Location
       ItsContextMenu.Items.Clear()
@@ -171,11 +170,11 @@ Public Class SuperDocument
         If (DrawRect Or DrawLine) = True Then
             CursePos = e.Location
             ' A line keeps its direction; a rectangle runs from its smaller corner.
-            If dr1 Then
+            If isDrawing Then
                 If DrawLine Then
-                    DrawRect1 = New Rectangle(DrawStart.X, DrawStart.Y, CursePos.X - DrawStart.X, CursePos.Y - DrawStart.Y)
+                    DrawingRect = New Rectangle(DrawStart.X, DrawStart.Y, CursePos.X - DrawStart.X, CursePos.Y - DrawStart.Y)
                 Else
-                    DrawRect1 = Rectangle.FromLTRB(Math.Min(DrawStart.X, CursePos.X), Math.Min(DrawStart.Y, CursePos.Y), Math.Max(DrawStart.X, CursePos.X), Math.Max(DrawStart.Y, CursePos.Y))
+                    DrawingRect = Rectangle.FromLTRB(Math.Min(DrawStart.X, CursePos.X), Math.Min(DrawStart.Y, CursePos.Y), Math.Max(DrawStart.X, CursePos.X), Math.Max(DrawStart.Y, CursePos.Y))
                 End If
                 MainEditor.UpdateDrawingSelection()
             End If
@@ -210,7 +209,7 @@ Public Class SuperDocument
         DrawRect = False
         DrawLine = False
         Me.Refresh()
-        dr1 = False
+        isDrawing = False
 
         MoveItem = False
   End Sub
