@@ -2,11 +2,6 @@ Imports System.Drawing.Color
 Partial Public Class Editor
     Inherits System.Windows.Forms.Form
 
-#Region "EditorTimerStuff"
-#End Region
-#Region " Windows Form Designer generated code "
-
-#End Region
 #Region "CreateDocuments"
     Private Sub NewDocument_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewDocument.Click
         ' The limit counts open tab buttons, not TotalDocs. Closed slots are never reused, so

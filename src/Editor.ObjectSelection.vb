@@ -2,9 +2,6 @@ Imports System.Drawing.Drawing2D
 Partial Public Class Editor
     Inherits System.Windows.Forms.Form
 
-#Region "Declarations And Routines"
-
-#End Region
 
 
     Private Sub Objectlist_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ObjectList.SelectedIndexChanged

@@ -10,9 +10,9 @@ Partial Public Class Editor
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
 
 
-        ' GetAsyncKeyState(1) polls the left mouse button, and 0 means it is not down, so the drag
+        ' A 0 from GetAsyncKeyState means the left mouse button is not down, so the drag
         ' ends as soon as the button is released.
-        If GetAsyncKeyState(1) = 0 Then
+        If GetAsyncKeyState(Keys.LButton) = 0 Then
             MoveItem = False
         End If
         Dim ctrl, parentctrl

@@ -188,7 +188,7 @@ Partial Public Class Editor
 
                     ObjectList.Items.Remove(Control.name)
 
-                    RemoveZorder((CStr(Control.name)))
+                    RemoveZorder(CStr(Control.name))
                 Next
             End If
 

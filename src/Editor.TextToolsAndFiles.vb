@@ -29,8 +29,8 @@ Partial Public Class Editor
     Private Sub Fonts_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Fonts.SelectedIndexChanged, Fonts.TextChanged
         If DoNotExecute Then Exit Sub
         Try
-            For Each obj12 As Object In SelectedObjects
-                obj12.Font = New Font(Fonts.Text, CSng(obj12.font.size), CType(obj12.font.style, FontStyle))
+            For Each SelectedObject As Object In SelectedObjects
+                SelectedObject.Font = New Font(Fonts.Text, CSng(SelectedObject.font.size), CType(SelectedObject.font.style, FontStyle))
             Next
         Catch
         End Try
@@ -44,9 +44,9 @@ Partial Public Class Editor
         Dim Style As FontStyle = FontStyle.Bold
         If sender Is Italics Then Style = FontStyle.Italic
         If sender Is UnderLine Then Style = FontStyle.Underline
-        For Each obj12 As Object In SelectedObjects
+        For Each SelectedObject As Object In SelectedObjects
             Try
-                obj12.Font = New Font(CType(obj12.Font, Font), CType(obj12.Font.Style, FontStyle) Xor Style)
+                SelectedObject.Font = New Font(CType(SelectedObject.Font, Font), CType(SelectedObject.Font.Style, FontStyle) Xor Style)
             Catch
             End Try
         Next

@@ -88,7 +88,7 @@ Public Class SuperArtText
         ' This loop is modal. It runs until the left button is pressed, or DestroyMouseEvent is
         ' raised while DoEvents is pumping messages.
         DestroyMouseEvent = False
-        While GetAsyncKeyState(1) = 0
+        While GetAsyncKeyState(Keys.LButton) = 0
             Application.DoEvents()
             If DestroyMouseEvent = True Then
                 DestroyMouseEvent = False

@@ -80,7 +80,7 @@ Public Class SuperLabel
         Dim OriginalWidth As Integer = Width
         Dim OriginalHeight As Integer = Height
         DestroyMouseEvent = False
-        While GetAsyncKeyState(1) = 0
+        While GetAsyncKeyState(Keys.LButton) = 0
             Application.DoEvents()
             If DestroyMouseEvent = True Then
                 DestroyMouseEvent = False
