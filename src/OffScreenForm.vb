@@ -160,7 +160,6 @@ ET:
         G1.ReleaseHdc()
         G0.ReleaseHdc()
 
-        recAll = New RectangleF
         recAll = G2.VisibleClipBounds
 
         ' P1 and P2 are both Doc.Width by Doc.Height, so this offset works out to 0,0.

@@ -24,8 +24,8 @@ Partial Class Preview1
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
-        Me.Button1 = New System.Windows.Forms.Button()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.ZoomOutButton = New System.Windows.Forms.Button()
+        Me.ZoomInButton = New System.Windows.Forms.Button()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -39,23 +39,23 @@ Partial Class Preview1
         Me.PictureBox1.TabIndex = 0
         Me.PictureBox1.TabStop = False
         '
-        'Button1
+        'ZoomOutButton
         '
-        Me.Button1.Location = New System.Drawing.Point(2, 3)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(82, 22)
-        Me.Button1.TabIndex = 1
-        Me.Button1.Text = "Zoom Out"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.ZoomOutButton.Location = New System.Drawing.Point(2, 3)
+        Me.ZoomOutButton.Name = "ZoomOutButton"
+        Me.ZoomOutButton.Size = New System.Drawing.Size(82, 22)
+        Me.ZoomOutButton.TabIndex = 1
+        Me.ZoomOutButton.Text = "Zoom Out"
+        Me.ZoomOutButton.UseVisualStyleBackColor = True
         '
-        'Button2
+        'ZoomInButton
         '
-        Me.Button2.Location = New System.Drawing.Point(85, 3)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(82, 22)
-        Me.Button2.TabIndex = 2
-        Me.Button2.Text = "Zoom In"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.ZoomInButton.Location = New System.Drawing.Point(85, 3)
+        Me.ZoomInButton.Name = "ZoomInButton"
+        Me.ZoomInButton.Size = New System.Drawing.Size(82, 22)
+        Me.ZoomInButton.TabIndex = 2
+        Me.ZoomInButton.Text = "Zoom In"
+        Me.ZoomInButton.UseVisualStyleBackColor = True
         '
         'Preview1
         '
@@ -63,8 +63,8 @@ Partial Class Preview1
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(797, 534)
-        Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.ZoomInButton)
+        Me.Controls.Add(Me.ZoomOutButton)
         Me.Controls.Add(Me.PictureBox1)
         Me.Name = "Preview1"
         Me.Text = "Preview"
@@ -74,7 +74,7 @@ Partial Class Preview1
 
     End Sub
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents ZoomOutButton As System.Windows.Forms.Button
+    Friend WithEvents ZoomInButton As System.Windows.Forms.Button
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
 End Class

@@ -7,7 +7,7 @@ Public Class Preview1
     Private CapX, CapY As Short
     Dim ZoomLevel As Short = 0
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub ZoomOutButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZoomOutButton.Click
         ' ZoomLevel stays within -6..6. Sizes are rounded to whole pixels at each step, so zooming
         ' out and back in may be a pixel off.
         If ZoomLevel = -6 Then Exit Sub
@@ -23,13 +23,10 @@ Public Class Preview1
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub ZoomInButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZoomInButton.Click
         If ZoomLevel = 6 Then Exit Sub
         ZoomLevel += 1
-        Dim X, Y As Short
         With PictureBox1
-            X = .Height
-            Y = .Width
             .Width *= 1.25
             .Height *= 1.25
         End With
@@ -50,7 +47,7 @@ Public Class Preview1
         PictureBox1.Height = PictureBox1.BackgroundImage.Height
         PictureBox1.BackgroundImageLayout = ImageLayout.Stretch
         ' Opens one step zoomed out: ZoomLevel is -1 and a 1000x800 image shows at 800x640.
-        Button1_Click(sender, e)
+        ZoomOutButton_Click(sender, e)
     End Sub
 
     Private Sub Preview1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint

@@ -22,7 +22,7 @@ Public Class SuperShapeContainer
     Public DrawSelector As Boolean
     Public DrawBorder As Boolean
     Public DrawBorderDouble As Boolean
-    Public Borderx2 As Integer
+    Public BorderWidth As Integer
     Public BorderDashStyle As System.Drawing.Drawing2D.DashStyle
     Public BorderColor As Color
 #End Region
@@ -36,7 +36,7 @@ Public Class SuperShapeContainer
         DrawBorderDouble = False
         ' Default border width for the shape is one pixel, solid and black, matching the text box
         ' defaults.
-        Borderx2 = 1
+        BorderWidth = 1
         BorderDashStyle = Drawing2D.DashStyle.Solid
         BorderColor = Color.Black
     End Sub

@@ -21,10 +21,10 @@ Public Class OutputTests
             Assert.Equal(Color.Red.ToArgb(), Shown.GetPixel(610, 910).ToArgb())
             Assert.Equal(Color.White.ToArgb(), Shown.GetPixel(110, 110).ToArgb())
             Dim Start As Size = Preview.PictureBox1.Size
-            Preview.Button2.PerformClick()
+            Preview.ZoomInButton.PerformClick()
             Assert.Equal(CInt(Start.Width * 1.25), Preview.PictureBox1.Width)
-            Preview.Button1.PerformClick()
-            Preview.Button1.PerformClick()
+            Preview.ZoomOutButton.PerformClick()
+            Preview.ZoomOutButton.PerformClick()
             Assert.True(Preview.PictureBox1.Width < Start.Width)
             Preview.Close()
         Finally
