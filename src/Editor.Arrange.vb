@@ -11,7 +11,7 @@ Partial Public Class Editor
         End If
         If Not IsNothing(MyControl) Then
             MyControl.textalign = ContentAlignment.MiddleRight
-            updateblits1 = True
+            UpdateBlits = True
         End If
     End Sub
     Private Sub PictureButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureButton.Click
@@ -73,7 +73,7 @@ Partial Public Class Editor
             ObjectList.SelectedItem = ItemToAdd.name
             Objectlist_SelectedIndexChanged(sender, e)
             MyControl.drawselector = True
-            UpdateBlits1 = True
+            UpdateBlits = True
             AddZorder(ItemToAdd.Name)
 
         End If
@@ -89,14 +89,14 @@ Partial Public Class Editor
             ' False moves the item toward the front and True toward the back. ApplyZorder must
             ' follow for the page to reflect the new order.
             ChangeZorder(MyControl.name, False)
-            UpdateBlits1 = True
+            UpdateBlits = True
             ApplyZorder()
         End If
     End Sub
     Private Sub SendToBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendToBackButton.Click
         If Not IsNothing(MyControl) Then
             ChangeZorder(MyControl.name, True)
-            UpdateBlits1 = True
+            UpdateBlits = True
             ApplyZorder()
         End If
     End Sub

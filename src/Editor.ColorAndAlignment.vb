@@ -45,7 +45,7 @@ Partial Public Class Editor
             End Try
         Next
         UpdateOriginals()
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
     Public Sub AlignBottom()
         Dim bottomVal As Short = 0
@@ -62,7 +62,7 @@ Partial Public Class Editor
             End Try
         Next
         UpdateOriginals()
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
     Public Sub AlignLeft()
         Dim LeftVal As Short = 0
@@ -90,7 +90,7 @@ Partial Public Class Editor
             End Try
         Next
         UpdateOriginals()
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
     Public Sub AlignRight()
         Dim rightval As Short = 0
@@ -116,7 +116,7 @@ Partial Public Class Editor
             End Try
         Next
         UpdateOriginals()
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
     Public Sub MakeObjectsSameSize()
         Dim Width As Short = 0
@@ -140,7 +140,7 @@ Partial Public Class Editor
         Next
 
         UpdateOriginals()
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
     Public Sub CenterVertControls()
         ' One Try wraps the whole loop, so the first failure leaves the remaining objects

@@ -6,12 +6,12 @@ Partial Class Editor
     Friend WithEvents DocWidth As System.Windows.Forms.TextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Panel_ObjectCaptoin As System.Windows.Forms.Panel
-    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents PollTimer As System.Windows.Forms.Timer
     Friend WithEvents VertMaker As System.Windows.Forms.PictureBox
     Friend WithEvents HorzMarker As System.Windows.Forms.PictureBox
     Friend WithEvents FontDialog2 As System.Windows.Forms.FontDialog
     Friend WithEvents DocumentListPicture As System.Windows.Forms.PictureBox
-    Friend WithEvents Timer3 As System.Windows.Forms.Timer
+    Friend WithEvents ArrowKeyTimer As System.Windows.Forms.Timer
     Friend WithEvents Link_Help As System.Windows.Forms.LinkLabel
     Friend WithEvents OutPutPreview As System.Windows.Forms.Button
     Friend WithEvents ColorSchemePicture As System.Windows.Forms.PictureBox
@@ -46,9 +46,9 @@ Partial Class Editor
     Friend WithEvents DSR As System.Windows.Forms.PictureBox
     Friend WithEvents DST As System.Windows.Forms.PictureBox
     Friend WithEvents DSB As System.Windows.Forms.PictureBox
-    Friend WithEvents Timer4 As System.Windows.Forms.Timer
+    Friend WithEvents GridTimer As System.Windows.Forms.Timer
     Friend WithEvents DrawLineButton As System.Windows.Forms.Button
-    Friend WithEvents Timer5 As System.Windows.Forms.Timer
+    Friend WithEvents VideoTimer As System.Windows.Forms.Timer
     Friend WithEvents AlignLeftButton As System.Windows.Forms.Label
     Friend WithEvents AlignRightButton As System.Windows.Forms.Label
 End Class

@@ -123,7 +123,7 @@ Partial Public Class Editor
     Private Sub Editor_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         ' Releasing any key clears ControlDown, not only the Ctrl key.
         ControlDown = False
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
     Private Sub Editor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ColorDestination = "Forecolor"
@@ -174,14 +174,14 @@ Partial Public Class Editor
         For s = 0 To Fonts.Items.Count - 1
             Menu_Font.Items.Add(Fonts.Items(s).ToString)
         Next s
-        Timer1.Interval = 100
-        Timer1.Start()
+        RedrawTimer.Interval = 100
+        RedrawTimer.Start()
         TheContextMenu = Menu_RightClick
         Editor_Resize(sender, e)
         HRulerGraph = HorzRuler.CreateGraphics
         VRulerGraph = VertRuler.CreateGraphics
-        Timer2.Start()
-        Timer3.Start()
+        PollTimer.Start()
+        ArrowKeyTimer.Start()
         OpenFilesList = New ListThing
         OpenFilesList.Left = 1
         OpenFilesList.Top = 1
@@ -217,9 +217,9 @@ Partial Public Class Editor
             ColorMode = "Black"
             SetColorScheme(ColorMode)
         End If
-        If VideoMode = True Then Timer5.Start()
-        Timer4.Interval = 750
-        Timer4.Start()
+        If VideoMode = True Then VideoTimer.Start()
+        GridTimer.Interval = 750
+        GridTimer.Start()
         Offs.StartPosition = FormStartPosition.Manual
         Offs.Show()
 

@@ -199,15 +199,15 @@ Partial Public Class Editor
     ''' A pending update is cleared even when a transparency update is already running, so that
     ''' request is not retried on a later tick.
     ''' </summary>
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub RedrawTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RedrawTimer.Tick
 
         ' The page is redrawn once no menu is open: under a window manager each move or resize of
         ' the off-screen form closes the application's open menus.
-        If updateblits1 = True And Not {Menu_RightClick, Menu_Boolean, Menu_Color, Menu_Font, Menu_Load, Menu_PictureMode}.Any(Function(m) m.Visible) Then
+        If UpdateBlits = True And Not {Menu_RightClick, Menu_Boolean, Menu_Color, Menu_Font, Menu_Load, Menu_PictureMode}.Any(Function(m) m.Visible) Then
             If UpdatingTransperancy = False Then
                 UpdateTransperancy()
             End If
-            updateblits1 = False
+            UpdateBlits = False
         End If
 
     End Sub

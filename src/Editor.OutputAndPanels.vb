@@ -261,7 +261,7 @@ Partial Public Class Editor
 
     Private Sub Button3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        updateblits1 = True
+        UpdateBlits = True
 
     End Sub
 
@@ -420,7 +420,7 @@ Partial Public Class Editor
             ObjectList.SelectedItem = MyControl.name
             Objectlist_SelectedIndexChanged(sender, e)
         Else
-            updateblits1 = True
+            UpdateBlits = True
         End If
     End Sub
 
@@ -460,7 +460,7 @@ Partial Public Class Editor
 
     Private Sub RotateDown_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RotateDown.MouseUp
         MouseIsDown = False
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
 
     ''' <summary>
@@ -493,7 +493,7 @@ Partial Public Class Editor
     Private Sub RotateUp_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RotateUp.MouseUp
         MouseIsDown = False
 
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
 
     Private Sub FontSize_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FontSize.TextChanged

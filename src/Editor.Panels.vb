@@ -10,7 +10,7 @@ Partial Public Class Editor
     ''' It runs only when neither the text box nor the property grid has focus, no entry box is
     ''' shown and the main form has focus. This keeps typed arrow keys from also moving objects.
     ''' </summary>
-    Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
+    Private Sub ArrowKeyTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ArrowKeyTimer.Tick
         If ControlText.Focused = False And PropertyList.Focused = False And EntryBoxVisible = False And MainformFocused = True Then
             If GetAsyncKeyState(Keys.Up) Then
                 ' Each direction is checked on its own, so two held keys move the selection

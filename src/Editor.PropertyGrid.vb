@@ -16,7 +16,7 @@ Partial Public Class Editor
             Case "SuperLabel"
                 Return New String() {"Name|Name|Text", "Text|Text|Text", "Font|Font|Font", "Font Size|Font|Text", "Fore Color|ForeColor|Color", "Back Color|BackColor|Color"}.Concat(Border).ToArray()
             Case "SuperArtText"
-                ' Timer2 writes the rotation into row 15.
+                ' PollTimer writes the rotation into row 15.
                 Return New String() {"Name|Name|Text", "Text|ArtText|Text", "Font|Font|Font", "Font Size|Font|Text", "Fore Color|ForeColor|Color", "Back Color|BackColor|Color",
                     "Opacity|Opacity|Text", "Anti-Aliasing|AntiAliasing|Boolean", "Texture|FillTextureFile|Image", "Stretch Texture|StretchTexture|Boolean",
                     "Outline|Outline|Boolean", "Outline Size|OutlineSize|Text", "Outline Color|OutlineColor|Color", "Outline Opacity|OutlineOpacity|Text",
@@ -82,7 +82,7 @@ Partial Public Class Editor
         Row.Cells(1).Value = PropertyText(Row.Cells(0).Value, Member)
         If SelectedCell = "Text" Then ControlText.Text = Row.Cells(1).Value
         MyControl.Refresh()
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
 
     ''' <summary>
@@ -132,7 +132,7 @@ Partial Public Class Editor
         CallByName(MyControl, Member, CallType.Let, e.ClickedItem.Text = "True")
         MyControl.Refresh()
         PopulateProperties()
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
 
     ''' <summary>
@@ -166,14 +166,14 @@ Partial Public Class Editor
         End Try
         MyControl.Refresh()
         PopulateProperties()
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
 
     Private Sub Menu_Font_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles Menu_Font.ItemClicked
         MyControl.Font = New Font(e.ClickedItem.Text, CSng(MyControl.Font.Size), CType(MyControl.Font.Style, FontStyle))
         MyControl.Refresh()
         PopulateProperties()
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
 
     ''' <summary>
@@ -207,7 +207,7 @@ Partial Public Class Editor
         CallByName(MyControl, Member, CallType.Let, FileName)
         MyControl.Refresh()
         PopulateProperties()
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
 
     Private Sub Menu_PictureMode_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles Menu_PictureMode.ItemClicked
@@ -220,7 +220,7 @@ Partial Public Class Editor
                 MyControl.BackgroundImageLayout = ImageLayout.Tile
         End Select
         PopulateProperties()
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
 #End Region
 End Class

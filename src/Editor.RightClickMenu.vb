@@ -478,7 +478,7 @@ Partial Public Class Editor
 
         ' Runs after every click, including clicks that match no branch.
         Try
-            updateblits1 = True
+            UpdateBlits = True
         Catch
         End Try
 

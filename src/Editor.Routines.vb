@@ -64,7 +64,7 @@ Partial Public Class Editor
             Next
 
         End With
-        updateblits1 = True
+        UpdateBlits = True
 
 
     End Sub
@@ -105,7 +105,7 @@ Partial Public Class Editor
             Next
 
         End With
-        updateblits1 = True
+        UpdateBlits = True
 
     End Sub
 
@@ -319,7 +319,7 @@ Partial Public Class Editor
 
         ApplyZorder()
 
-        updateblits1 = True
+        UpdateBlits = True
 
         PageSetupList_SelectedIndexChanged(sender, e)
 

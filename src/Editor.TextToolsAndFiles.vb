@@ -22,7 +22,7 @@ Partial Public Class Editor
     Private Sub ControlText_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ControlText.KeyDown
         If e.KeyCode = Keys.Enter Then
             PopulateProperties()
-            updateblits1 = True
+            UpdateBlits = True
         End If
     End Sub
 
@@ -34,7 +34,7 @@ Partial Public Class Editor
             Next
         Catch
         End Try
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
 
     ''' <summary>
@@ -50,7 +50,7 @@ Partial Public Class Editor
             Catch
             End Try
         Next
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
 
     ''' <summary>
@@ -63,7 +63,7 @@ Partial Public Class Editor
         RightJustify.BorderStyle = BorderStyle.None
         If Not IsNothing(MyControl) Then
             MyControl.textalign = If(sender Is LeftJustify, ContentAlignment.MiddleLeft, ContentAlignment.MiddleCenter)
-            updateblits1 = True
+            UpdateBlits = True
         End If
     End Sub
 
@@ -74,7 +74,7 @@ Partial Public Class Editor
     Private Sub FontColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FontColor.Click, FontBackColor.Click
         ColorDestination = If(sender Is FontColor, "Forecolor", "Backcolor")
         SetColor()
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
 #End Region
 

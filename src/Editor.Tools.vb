@@ -43,7 +43,7 @@ Partial Public Class Editor
             SetColor()
         Catch
         End Try
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
     End Sub
@@ -109,7 +109,7 @@ Partial Public Class Editor
 
 
         Next
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
     End Sub
@@ -124,7 +124,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -136,7 +136,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -150,7 +150,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -163,7 +163,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -176,7 +176,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -190,7 +190,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
     End Sub
@@ -203,7 +203,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -217,7 +217,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -231,7 +231,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -244,7 +244,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -257,7 +257,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -270,7 +270,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -283,7 +283,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
     End Sub
@@ -295,7 +295,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -308,7 +308,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -321,7 +321,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -335,7 +335,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
     End Sub
@@ -388,7 +388,7 @@ Partial Public Class Editor
         Catch
         End Try
 
-        updateblits1 = True
+        UpdateBlits = True
         MyControl.refresh()
         Objectlist_SelectedIndexChanged(sender, e)
 
@@ -398,7 +398,7 @@ Partial Public Class Editor
     ''' Redraws the grid on every tick while it is on. Errors are swallowed, for example when
     ''' CurrentDoc does not index a page.
     ''' </summary>
-    Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
+    Private Sub GridTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridTimer.Tick
         Try
 
             If Docs(CurrentDoc).Grid = True Then
@@ -441,7 +441,7 @@ Partial Public Class Editor
             If IsNothing(Docs(CurrentDoc).BackgroundImage) = False Then
                 background = Docs(CurrentDoc).BackgroundImage
                 Docs(CurrentDoc).BackgroundImage = Nothing
-                updateblits1 = True
+                UpdateBlits = True
             End If
             ' Waits for DrawLine to be cleared elsewhere. On each pass the page is given focus
             ' again so it keeps receiving the mouse input.
@@ -468,7 +468,7 @@ Partial Public Class Editor
             Loop
             If IsNothing(background) = False Then
                 Docs(CurrentDoc).BackgroundImage = background
-                updateblits1 = True
+                UpdateBlits = True
             End If
             If cancel = True Then
                 ModelLine.Visible = False
@@ -531,7 +531,7 @@ Partial Public Class Editor
             SelectedObjects.Add(x)
             ObjectList.SelectedItem = x.Name
             Objectlist_SelectedIndexChanged(sender, e)
-            updateblits1 = True
+            UpdateBlits = True
             DrawLine = False
             AddaControl = False
             ModelLine.Visible = False
@@ -549,10 +549,10 @@ Partial Public Class Editor
 
     End Sub
 
-    Private Sub Timer5_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
+    Private Sub VideoTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VideoTimer.Tick
         ' In video mode a redraw is requested on every tick, whether or not anything changed.
         If VideoMode = True Then
-            updateblits1 = True
+            UpdateBlits = True
         End If
     End Sub
 

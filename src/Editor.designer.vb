@@ -86,7 +86,7 @@ Partial Class Editor
         Me.PictureButton = New System.Windows.Forms.Button()
         Me.TextButton = New System.Windows.Forms.Button()
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.RedrawTimer = New System.Windows.Forms.Timer(Me.components)
         Me.PrintDialog1 = New System.Windows.Forms.PrintDialog()
         Me.Menu_RightClick = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.SaveFile = New System.Windows.Forms.SaveFileDialog()
@@ -138,9 +138,9 @@ Partial Class Editor
         Me.Panel_ObjectCaptoin = New System.Windows.Forms.Panel()
         Me.CenteringGroup = New System.Windows.Forms.Panel()
         Me.DepthOrderGroup = New System.Windows.Forms.Panel()
-        Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
+        Me.PollTimer = New System.Windows.Forms.Timer(Me.components)
         Me.FontDialog2 = New System.Windows.Forms.FontDialog()
-        Me.Timer3 = New System.Windows.Forms.Timer(Me.components)
+        Me.ArrowKeyTimer = New System.Windows.Forms.Timer(Me.components)
         Me.ColorPaletPanel = New System.Windows.Forms.Panel()
         Me.PictureBox18 = New System.Windows.Forms.PictureBox()
         Me.PictureBox13 = New System.Windows.Forms.PictureBox()
@@ -165,8 +165,8 @@ Partial Class Editor
         Me.Color1 = New System.Windows.Forms.PictureBox()
         Me.MoreColorsLink = New System.Windows.Forms.LinkLabel()
         Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
-        Me.Timer4 = New System.Windows.Forms.Timer(Me.components)
-        Me.Timer5 = New System.Windows.Forms.Timer(Me.components)
+        Me.GridTimer = New System.Windows.Forms.Timer(Me.components)
+        Me.VideoTimer = New System.Windows.Forms.Timer(Me.components)
         Me.HorzMarker2 = New System.Windows.Forms.PictureBox()
         Me.VertMaker2 = New System.Windows.Forms.PictureBox()
         Me.HorzMarker = New System.Windows.Forms.PictureBox()
@@ -1471,9 +1471,9 @@ Partial Class Editor
         Me.DepthOrderGroup.Size = New System.Drawing.Size(48, 20)
         Me.DepthOrderGroup.TabIndex = 0
         '
-        'Timer2
+        'PollTimer
         '
-        Me.Timer2.Interval = 1
+        Me.PollTimer.Interval = 1
         '
         'ColorPaletPanel
         '
@@ -1725,9 +1725,9 @@ Partial Class Editor
         Me.MoreColorsLink.TabStop = True
         Me.MoreColorsLink.Text = "More"
         '
-        'Timer4
+        'GridTimer
         '
-        Me.Timer4.Interval = 1500
+        Me.GridTimer.Interval = 1500
         '
         'HorzMarker2
         '

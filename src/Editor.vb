@@ -68,7 +68,7 @@ Partial Public Class Editor
     Friend WithEvents ArtTextButton As System.Windows.Forms.Button
     Friend WithEvents PictureButton As System.Windows.Forms.Button
     Friend WithEvents TextButton As System.Windows.Forms.Button
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents RedrawTimer As System.Windows.Forms.Timer
     Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
     Friend WithEvents Menu_RightClick As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents SaveFile As System.Windows.Forms.SaveFileDialog

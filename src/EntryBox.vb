@@ -36,7 +36,7 @@ Public Class EntryBox
             MainEditor.ControlText.Text = TextBox1.Text
             MainEditor.PopulateProperties()
         End If
-        updateblits1 = True
+        UpdateBlits = True
         Close()
     End Sub
 

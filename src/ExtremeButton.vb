@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The tab button that ListThing makes for each open document. A click makes its document the
-''' current one: Timer2 switches to it once SelectedFilesTabName changes.
+''' current one: PollTimer switches to it once SelectedFilesTabName changes.
 ''' </summary>
 Public Class ExtremeButton
     Inherits Button

@@ -116,7 +116,7 @@ Module Module1
     Public PlacementThing As New Panel
     Public PreL As New Preloaded
     Public SelectedObjects As New Microsoft.VisualBasic.Collection
-    Public updateblits1 As Boolean = False
+    Public UpdateBlits As Boolean = False
     Public HoverColor As Color = Color.BlueViolet
     Public AlternateHoverColor As Color = Color.Yellow
     ''' <summary>

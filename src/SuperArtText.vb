@@ -209,7 +209,7 @@ Public Class SuperArtText
                             Docs(CurrentDoc).History.Add(Control.Name, "Move", Control.originalLeft1 & ":" & Control.originaltop1, Control.Left & ":" & Control.Top)
                         End If
                     Next
-                    updateblits1 = True
+                    UpdateBlits = True
                     ' The current positions are stored as the new originals, so the next group
                     ' drag starts from where this one ended.
                     For Each Control In SelectedObjects
@@ -258,7 +258,7 @@ Public Class SuperArtText
                 ItsContextMenu.Items.Add("Cut")
                 ItsContextMenu.Items.Add("Rotate")
                 ItsContextMenu.Show(Me, e.Location)
-                updateblits1 = True
+                UpdateBlits = True
                 Exit Sub
             Else
                 ' A plain left click clears any group selection and selects this control alone.
@@ -490,7 +490,7 @@ Public Class SuperArtText
                     originalLeft1 = Left
                     originaltop1 = Top
 
-                    updateblits1 = True
+                    UpdateBlits = True
                     Cursor = Cursors.Arrow
                     SizeOrientation = ""
                 Else 'We handle the moving here
@@ -543,7 +543,7 @@ Public Class SuperArtText
                     Docs(CurrentDoc).History.Add(Name, "Move", originalLeft1 & ":" & originaltop1, Left & ":" & Top)
                     originalLeft1 = Left
                     originaltop1 = Top
-                    updateblits1 = True
+                    UpdateBlits = True
                 End If
 
             Case Windows.Forms.MouseButtons.Right

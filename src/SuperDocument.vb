@@ -151,7 +151,7 @@ Public Class SuperDocument
 
       End Try
       Try
-        updateblits1 = True
+        UpdateBlits = True
       Catch ex As Exception
 
       End Try

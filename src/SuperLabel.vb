@@ -90,7 +90,7 @@ Public Class SuperLabel
             Height = Math.Max(10, OriginalHeight + Cursor.Position.Y - MoveStartY)
             Refresh()
         End While
-        updateblits1 = True
+        UpdateBlits = True
     End Sub
 
 #Region "Mouse handling"
@@ -150,7 +150,7 @@ Public Class SuperLabel
                             Application.DoEvents()
                         Next o
                     End While
-                    updateblits1 = True
+                    UpdateBlits = True
                     ' Stores the final positions as the new originals, so the next group drag
                     ' starts from where this one ended.
                     For Each toSet In SelectedObjects
@@ -193,7 +193,7 @@ Public Class SuperLabel
                 Me.ItsContextMenu.Items.Add("Cut")
                 Me.ItsContextMenu.Items.Add("Size")
                 Me.ItsContextMenu.Show(Me, e.Location)
-                updateblits1 = True
+                UpdateBlits = True
                 Exit Sub
             End If
             OriginalLeft1 = Me.Left
@@ -346,7 +346,7 @@ Public Class SuperLabel
                                 End If
                             End While
                     End Select
-                    updateblits1 = True
+                    UpdateBlits = True
                     ' Resetting the cursor and orientation makes the next left press drag the box
                     ' instead of resizing it.
                     Me.Cursor = Cursors.Arrow
@@ -397,7 +397,7 @@ Public Class SuperLabel
                     OriginalLeft1 = Me.Left
                     OriginalTop1 = Me.Top
                 End If
-                updateblits1 = True
+                UpdateBlits = True
             Case MouseButtons.Right
                 Me.ItsContextMenu.Items.Clear()
                 Me.ItsContextMenu.Items.Add("Copy")

@@ -115,7 +115,7 @@ Public Class SuperLineShape
                 End If
                 Application.DoEvents()
             Next
-            updateblits1 = True
+            UpdateBlits = True
             MoveItem = False
             Me.Refresh()
             ' A Ctrl drag ends here and skips the single-selection handling below.
@@ -216,10 +216,10 @@ Public Class SuperLineShape
                         End If
                     Loop
                 End If
-                updateblits1 = True
+                UpdateBlits = True
 
 
-                updateblits1 = True
+                UpdateBlits = True
 
             Case Windows.Forms.MouseButtons.Right
                 ' Set when this line is already selected, so a right-click never adds it twice.

@@ -190,7 +190,7 @@ Public Class SuperPictureBox
                     Next
 
 
-                    updateblits1 = True
+                    UpdateBlits = True
                     For Each Chj In SelectedObjects
 
                         If Chj.type = "SuperLineShape" Then
@@ -259,7 +259,7 @@ Public Class SuperPictureBox
                 ItsContextMenu.Items.Add("Flip Vertically")
                 ItsContextMenu.Items.Add("Flip Horizontally")
                 ItsContextMenu.Show(Me, e.Location)
-                updateblits1 = True
+                UpdateBlits = True
                 Exit Sub
             Else
 
@@ -471,7 +471,7 @@ Public Class SuperPictureBox
                     Docs(CurrentDoc).History.Add(Me.Name, "Resize", OldWidth & ":" & OldHeight, Me.Width & ":" & Me.Height)
                     Docs(CurrentDoc).History.Index = 20
 
-                    updateblits1 = True
+                    UpdateBlits = True
                     Me.Cursor = Cursors.Arrow
                     SizeOrientation = ""
                     Exit Select
@@ -535,7 +535,7 @@ Public Class SuperPictureBox
 
                 End If
 
-                updateblits1 = True
+                UpdateBlits = True
         End Select
 
 

@@ -158,7 +158,7 @@ Public Class _3dText
             .LightY = LightInfo.y
             .LightZ = LightInfo.z
         End With
-        updateblits1 = True
+        UpdateBlits = True
         Text3dName = Item.Name
         Close()
     End Sub

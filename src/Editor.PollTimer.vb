@@ -7,7 +7,7 @@ Imports System
 Partial Public Class Editor
     Inherits System.Windows.Forms.Form
 
-    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
+    Private Sub PollTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PollTimer.Tick
 
 
         ' A 0 from GetAsyncKeyState means the left mouse button is not down, so the drag
@@ -63,7 +63,7 @@ Partial Public Class Editor
                             ' Unselecting comes after the removals because the loop above still
                             ' reads SelectedObjects.
                             UnSelectControls()
-                            updateblits1 = True
+                            UpdateBlits = True
                         End If
                     End If
                     Try
