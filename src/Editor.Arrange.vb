@@ -216,11 +216,11 @@ Partial Public Class Editor
         End Select
     End Sub
     ''' <summary>
-    ''' Copies this form's font list and MyControl's 3D settings into theform, then opens it
+    ''' Copies this form's font list and MyControl's 3D settings into Text3dForm, then opens it
     ''' modally. MyControl must not be Nothing.
     ''' </summary>
     Public Sub Load3dText()
-        With theform
+        With Text3dForm
             .Fonts.Items.Clear()
             For X As Int16 = 0 To Fonts.Items.Count - 1
                 .Fonts.Items.Add(Fonts.Items(X))

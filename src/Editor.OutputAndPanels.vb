@@ -392,14 +392,14 @@ Partial Public Class Editor
     Private Sub Text3dButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text3dButton.Click
         ' The 3D text dialog gets its own copy of the editor's font list and the document's back
         ' colour as its clear colour.
-        theform = New _3dText
+        Text3dForm = New _3dText
         Text3dName = "None"
-        theform.EditType = False
-        theform.Fonts.Items.Clear()
+        Text3dForm.EditType = False
+        Text3dForm.Fonts.Items.Clear()
         For i As Short = 0 To Fonts.Items.Count - 1
-            theform.Fonts.Items.Add(Fonts.Items(CInt(i)))
+            Text3dForm.Fonts.Items.Add(Fonts.Items(CInt(i)))
         Next
-        With theform
+        With Text3dForm
             .LightingType.SelectedText = "Omni"
             .LightingType.Text = "Omni"
             .ClearColor = Docs(CurrentDoc).BackColor

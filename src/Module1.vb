@@ -105,7 +105,7 @@ Module Module1
     Public Offs As New OffScreenForm
     Public cancel As Boolean = True
     Public MainEditor As New Editor
-    Public theform As New _3dText
+    Public Text3dForm As New _3dText
     Public Text3dName As String = "None"
     Public EntryBoxVisible As Boolean = False
     ''' <summary>
@@ -258,7 +258,6 @@ Module Module1
         ' This local hides the module-level MyControl inside this function.
         Dim MyControl
         For Each MyControl In Document.Controls
-            item = New Object
             ' The shape container is skipped by its fixed name. Lines reach the new document
             ' through LineShapeCollection instead.
             If MyControl.name <> "ShapeContainer777" Then
