@@ -345,11 +345,6 @@ Partial Public Class Editor
         Smush
     End Enum
 
-    Enum SwingType
-        Up
-        Down
-        StopMe
-    End Enum
     Private Sub RotateUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RotateUp.Click
 
 
